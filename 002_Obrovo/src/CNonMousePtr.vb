@@ -1,0 +1,45 @@
+#Region "CNonMousePtr class Declarations (Do not translate)"
+Option Strict Off
+Option Explicit On
+#End Region
+#Region "CNonMousePtr class"
+''' <summary>
+''' This class sets up an object to hold a non-mouse pointer (the
+''' arrow or empty circle).  For example when launching a stand alone
+''' application the pointer is arrow.
+''' </summary>
+Friend Class CNonMousePtr
+#Region "CNonMousePtr class Variable Declarations"
+	'Local variable to hold the current mouse pointer so it
+	'can be reset when this object is destroyed
+	Dim m_lMousePointer As System.Windows.Forms.Cursor
+#End Region
+#Region "Class_Initialize_Renamed - Constructor associated with the CNonMousePtr class"
+	Private Sub Class_Initialize_Renamed()
+		
+		' The current pointer is saved before the arrow is shown, so finalization can put it
+		' back.
+		m_lMousePointer = System.Windows.Forms.Cursor.Current 'get the current mouse pointer
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default 'change it to the arrow
+		
+	End Sub
+	Public Sub New()
+		MyBase.New()
+		Class_Initialize_Renamed()
+	End Sub
+#End Region
+#Region "Class_Terminate_Renamed - Destructor executed when the CNonMousePtr class goes out of scope"
+       Private Sub Class_Terminate_Renamed()
+
+           System.Windows.Forms.Cursor.Current = m_lMousePointer
+
+       End Sub
+	Protected Overrides Sub Finalize()
+		' The pointer is restored only from Finalize, so this happens when the garbage
+		' collector finalizes the object, not at the end of the caller's scope.
+		Class_Terminate_Renamed()
+		MyBase.Finalize()
+	End Sub
+#End Region
+End Class
+#End Region

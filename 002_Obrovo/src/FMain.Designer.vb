@@ -1,0 +1,65 @@
+Partial Friend Class FMain
+	Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+	Public WithEvents lblProfileDesc As System.Windows.Forms.Label
+	Public WithEvents fraCurrProfile As System.Windows.Forms.GroupBox
+	Public WithEvents txtInvoiceTo As System.Windows.Forms.TextBox
+	Public WithEvents txtInvoiceFrom As System.Windows.Forms.TextBox
+	Public WithEvents _radRange_1 As System.Windows.Forms.RadioButton
+	Public WithEvents txtDateFrom As System.Windows.Forms.TextBox
+	Public WithEvents txtDateTo As System.Windows.Forms.TextBox
+	Public WithEvents _radRange_0 As System.Windows.Forms.RadioButton
+	Public WithEvents lblInvoiceTo As System.Windows.Forms.Label
+	Public WithEvents lblInvoiceFrom As System.Windows.Forms.Label
+	Public WithEvents lblDateFrom As System.Windows.Forms.Label
+	Public WithEvents lblDateTo As System.Windows.Forms.Label
+	Public WithEvents fraDateRange As System.Windows.Forms.GroupBox
+	Public WithEvents Label5 As System.Windows.Forms.Label
+	Public WithEvents fraSort As System.Windows.Forms.Panel
+	Public WithEvents cboDayTo As System.Windows.Forms.ComboBox
+	Public WithEvents cboDayFrom As System.Windows.Forms.ComboBox
+	Public WithEvents cmdSetDfltBusHours As System.Windows.Forms.Button
+	Public WithEvents txtTimeTo As System.Windows.Forms.TextBox
+	Public WithEvents txtTimeFrom As System.Windows.Forms.TextBox
+	Public WithEvents cmdSetAdvBusHours As System.Windows.Forms.Button
+	Public WithEvents _optBusHours_1 As System.Windows.Forms.RadioButton
+	Public WithEvents _optBusHours_0 As System.Windows.Forms.RadioButton
+	Public WithEvents _lblBusHours_3 As System.Windows.Forms.Label
+	Public WithEvents _lblBusHours_2 As System.Windows.Forms.Label
+	Public WithEvents _lblBusHours_1 As System.Windows.Forms.Label
+	Public WithEvents _lblBusHours_0 As System.Windows.Forms.Label
+	Public WithEvents fraBusHours As System.Windows.Forms.GroupBox
+	Public WithEvents _optSortCriteria_0 As System.Windows.Forms.RadioButton
+	Public WithEvents _optSortCriteria_3 As System.Windows.Forms.RadioButton
+	Public WithEvents _optSortCriteria_2 As System.Windows.Forms.RadioButton
+	Public WithEvents _optSortCriteria_1 As System.Windows.Forms.RadioButton
+	Public WithEvents _shpSortFocus_0 As Microsoft.VisualBasic.PowerPacks.OvalShape
+	Public WithEvents _shpSortFocus_1 As Microsoft.VisualBasic.PowerPacks.OvalShape
+	Public WithEvents _shpSortFocus_2 As Microsoft.VisualBasic.PowerPacks.OvalShape
+	Public WithEvents _shpSortFocus_3 As Microsoft.VisualBasic.PowerPacks.OvalShape
+	Public WithEvents picSortGroup As System.Windows.Forms.Panel
+	Public WithEvents txtTags As System.Windows.Forms.TextBox
+	Public WithEvents txtLPNs As System.Windows.Forms.TextBox
+	Public WithEvents txtFleetIDs As System.Windows.Forms.TextBox
+	Public WithEvents txtAcctID As System.Windows.Forms.TextBox
+	Public WithEvents _cmdLookupIDs_0 As ColCommandButton
+	Public WithEvents _cmdLookupIDs_1 As ColCommandButton
+	Public WithEvents _cmdLookupIDs_2 As ColCommandButton
+	Public WithEvents _cmdLookupIDs_3 As ColCommandButton
+	Public WithEvents lblTags As System.Windows.Forms.Label
+	Public WithEvents lblLPNs As System.Windows.Forms.Label
+	Public WithEvents lblFleetIDs As System.Windows.Forms.Label
+	Public WithEvents lblAcctIDs As System.Windows.Forms.Label
+	Public WithEvents fraSelCriteria As System.Windows.Forms.GroupBox
+	Public WithEvents _optRptOutputType_2 As System.Windows.Forms.RadioButton
+	Public WithEvents _optRptOutputType_1 As System.Windows.Forms.RadioButton
+	Public WithEvents _optRptOutputType_3 As System.Windows.Forms.RadioButton
+	Public WithEvents _optRptOutputType_0 As System.Windows.Forms.RadioButton
+	Public WithEvents fraRptOutput As System.Windows.Forms.GroupBox
+	Public WithEvents _optRptType_2 As System.Windows.Forms.RadioButton
+	Public WithEvents _optRptType_1 As System.Windows.Forms.RadioButton
+	Public WithEvents _optRptType_0 As System.Windows.Forms.RadioButton
+	Public WithEvents fraRptType As System.Windows.Forms.GroupBox
+	Public WithEvents cmdClose As ColCommandButton
+#End Region 
+End Class

@@ -1,0 +1,6 @@
+Partial Class obrovoDataSet1
+    Partial Class eTagDetailsDataTable
+
+    End Class
+
+End Class

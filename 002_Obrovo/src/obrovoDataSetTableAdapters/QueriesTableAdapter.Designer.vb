@@ -1,0 +1,7 @@
+Namespace obrovoDataSetTableAdapters
+
+    Public Class QueriesTableAdapter
+
+    End Class
+
+End Namespace
