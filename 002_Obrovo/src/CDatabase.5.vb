@@ -8,46 +8,10 @@ Partial Friend Class CDatabase
 	' Database wrapper class
 	'
 
-    Public Enum enuFieldRef
-        eG_FileVer = 0
-        eG_AcctNo
-        eG_InvNo
-        eG_InvEndDate
-        eG_InvStartDate
-        eD_eTag
-        eD_CostDate
-        eD_Cost
-        eD_CostGST
-        eD_LPN
-        eD_LPNState
-        eD_FleetID
-        eD_TollWay
-        eD_GantryStart
-        eD_GantryEnd
-        eD_EndDate
-        eF_CostDate
-        eF_Cost
-        eF_CostGST
-        eF_FeeDesc
-        eF_FeeReason
-        eF_FeeType
-        eF_FeeTypeData
-        eR_CostDate
-        eR_Cost
-        eR_CostGST
-        eR_LPN
-        eR_LPNState
-        eFF_FileVer
-        eFF_MIHSection
-        eFF_MIHVersion
-        eFF_FieldName
-        eFF_FieldPos
-        eFF_SourceSystem
-    End Enum
 
     ''' <summary>
     ''' Builds the cache used by GetFileField and SetFileField, one position per enuFieldRef member
-    ''' from 0 to eFF_SourceSystem. New members must go before eFF_SourceSystem, or the loop bound,
+    ''' from 0 to efrFILE_SourceSystem. New members must go before efrFILE_SourceSystem, or the loop bound,
     ''' the cache check and the "Case 0 To 33" ranges in those functions must all move with them.
     ''' </summary>
     Public Sub PrepareFieldLocations(ByVal sngVersion As Single)
@@ -68,118 +32,118 @@ Partial Friend Class CDatabase
         '
         ' Prepare an array to hold the field locations
         '
-        ReDim mlFieldPos_a(enuFieldRef.eFF_SourceSystem)
+        ReDim mlFieldPos_a(enuFieldRef.efrFILE_SourceSystem)
         '
         ' Cache the field location in each section
         '
-        For i = 0 To enuFieldRef.eFF_SourceSystem
+        For i = 0 To enuFieldRef.efrFILE_SourceSystem
             blnValid = False
             strSection = ""
             Select Case i
-                Case enuFieldRef.eG_FileVer
+                Case enuFieldRef.efrHDR_Ver
                     strSection = "MIHHEADER"
                     strField = "FileVer"
-                Case enuFieldRef.eG_AcctNo
+                Case enuFieldRef.efrACCT_AcctNo
                     strSection = "MIH005"
                     strField = "AcctNo"
-                Case enuFieldRef.eG_InvNo
+                Case enuFieldRef.efrACCT_InvNo
                     strSection = "MIH005"
                     strField = "InvNo"
-                Case enuFieldRef.eG_InvEndDate
+                Case enuFieldRef.efrACCT_InvEndDate
                     strSection = "MIH005"
                     strField = "InvEndDate"
-                Case enuFieldRef.eG_InvStartDate
+                Case enuFieldRef.efrACCT_InvStartDate
                     strSection = "MIH005"
                     strField = "InvStartDate"
 
-                Case enuFieldRef.eD_eTag
+                Case enuFieldRef.efrTRIP_ETag
                     strSection = "MIH004"
                     strField = "eTag"
-                Case enuFieldRef.eD_CostDate
+                Case enuFieldRef.efrTRIP_CostDate
                     strSection = "MIH004"
                     strField = "CostDate"
-                Case enuFieldRef.eD_Cost
+                Case enuFieldRef.efrTRIP_Cost
                     strSection = "MIH004"
                     strField = "Cost"
-                Case enuFieldRef.eD_CostGST
+                Case enuFieldRef.efrTRIP_CostGST
                     strSection = "MIH004"
                     strField = "CostGST"
-                Case enuFieldRef.eD_LPN
+                Case enuFieldRef.efrTRIP_LPN
                     strSection = "MIH004"
                     strField = "LPN"
-                Case enuFieldRef.eD_LPNState
+                Case enuFieldRef.efrTRIP_LPNState
                     strSection = "MIH004"
                     strField = "LPNState"
-                Case enuFieldRef.eD_FleetID
+                Case enuFieldRef.efrTRIP_FleetID
                     strSection = "MIH004"
                     strField = "FleetID"
-                Case enuFieldRef.eD_GantryStart
+                Case enuFieldRef.efrTRIP_GantryStart
                     strSection = "MIH004"
                     strField = "GantryStart"
-                Case enuFieldRef.eD_GantryEnd
+                Case enuFieldRef.efrTRIP_GantryEnd
                     strSection = "MIH004"
                     strField = "GantryEnd"
-                Case enuFieldRef.eD_EndDate
+                Case enuFieldRef.efrTRIP_EndDate
                     strSection = "MIH004"
                     strField = "EndDate"
-                Case enuFieldRef.eD_TollWay
+                Case enuFieldRef.efrTRIP_TollWay
                     strSection = "MIH004"
                     strField = "TollWay"
 
-                Case enuFieldRef.eF_CostDate
+                Case enuFieldRef.efrFEE_CostDate
                     strSection = "MIH010"
                     strField = "CostDate"
-                Case enuFieldRef.eF_Cost
+                Case enuFieldRef.efrFEE_Cost
                     strSection = "MIH010"
                     strField = "Cost"
-                Case enuFieldRef.eF_CostGST
+                Case enuFieldRef.efrFEE_CostGST
                     strSection = "MIH010"
                     strField = "CostGST"
-                Case enuFieldRef.eF_FeeType
+                Case enuFieldRef.efrFEE_FeeType
                     strSection = "MIH010"
                     strField = "FeeType"
-                Case enuFieldRef.eF_FeeTypeData
+                Case enuFieldRef.efrFEE_FeeTypeData
                     strSection = "MIH010"
                     strField = "FeeTypeData"
-                Case enuFieldRef.eF_FeeDesc
+                Case enuFieldRef.efrFEE_FeeDesc
                     strSection = "MIH010"
                     strField = "FeeDesc"
-                Case enuFieldRef.eF_FeeReason
+                Case enuFieldRef.efrFEE_FeeReason
                     strSection = "MIH010"
                     strField = "FeeReason"
 
-                Case enuFieldRef.eR_CostDate
+                Case enuFieldRef.efrDAY_CostDate
                     strSection = "MIH009"
                     strField = "CostDate"
-                Case enuFieldRef.eR_Cost
+                Case enuFieldRef.efrDAY_Cost
                     strSection = "MIH009"
                     strField = "Cost"
-                Case enuFieldRef.eR_CostGST
+                Case enuFieldRef.efrDAY_CostGST
                     strSection = "MIH009"
                     strField = "CostGST"
-                Case enuFieldRef.eR_LPN
+                Case enuFieldRef.efrDAY_LPN
                     strSection = "MIH009"
                     strField = "LPN"
-                Case enuFieldRef.eR_LPNState
+                Case enuFieldRef.efrDAY_LPNState
                     strSection = "MIH009"
                     strField = "LPNState"
 
-                Case enuFieldRef.eFF_FileVer
+                Case enuFieldRef.efrFILE_HdrVersion
                     strSection = "FFHEADER"
                     strField = "FileVer"
-                Case enuFieldRef.eFF_MIHSection
+                Case enuFieldRef.efrFILE_Section
                     strSection = "FF001"
                     strField = "MIHSection"
-                Case enuFieldRef.eFF_MIHVersion
+                Case enuFieldRef.efrFILE_Version
                     strSection = "FF001"
                     strField = "MIHVersion"
-                Case enuFieldRef.eFF_FieldName
+                Case enuFieldRef.efrFILE_FieldName
                     strSection = "FF001"
                     strField = "FieldName"
-                Case enuFieldRef.eFF_FieldPos
+                Case enuFieldRef.efrFILE_FieldPos
                     strSection = "FF001"
                     strField = "FieldPos"
-                Case enuFieldRef.eFF_SourceSystem
+                Case enuFieldRef.efrFILE_SourceSystem
                     strSection = "FF001"
                     strField = "SourceSystem"
             End Select
@@ -262,8 +226,8 @@ ErrHandler:
                 '
                 ' Check the array of field position has been cached
                 '
-                If UBound(mlFieldPos_a) <> enuFieldRef.eFF_SourceSystem Then
-                    ' A UBound other than eFF_SourceSystem means the cache was never built; the
+                If UBound(mlFieldPos_a) <> enuFieldRef.efrFILE_SourceSystem Then
+                    ' A UBound other than efrFILE_SourceSystem means the cache was never built; the
                     ' constructor leaves it at 0. Passing 1000 makes the first query in
                     ' PrepareFieldLocations take the highest MIHVersion not above 1000.
                     PrepareFieldLocations(1000)
@@ -314,7 +278,7 @@ ErrHandler:
                 '
                 ' Check the array of field position has been cached
                 '
-                If UBound(mlFieldPos_a) <> enuFieldRef.eFF_SourceSystem Then
+                If UBound(mlFieldPos_a) <> enuFieldRef.efrFILE_SourceSystem Then
                     ' The cache is built the same way as in GetFileField, so whichever of the two
                     ' is called first fills it.
                     PrepareFieldLocations(1000)
@@ -352,7 +316,7 @@ ErrHandler:
         Dim strErrDesc As String
         On Error GoTo ErrHandler
 
-        ' UBound 0 differs from eFF_SourceSystem, so the first GetFileField or SetFileField call
+        ' UBound 0 differs from efrFILE_SourceSystem, so the first GetFileField or SetFileField call
         ' triggers PrepareFieldLocations.
         ReDim mlFieldPos_a(0)
 

@@ -674,6 +674,46 @@ ErrLabel:
 		Resume ExitLabel
 	End Sub
 	
+	''' <summary>
+	''' Names the seven days Sunday to Saturday and resets them to the defaults: Monday to Friday
+	''' checked, each day starting at DFLT_TIME_FROM for DFLT_DURATION hours.
+	''' </summary>
+	Private Sub ShowDefaultBusDays()
+		Dim lErrNum As Integer
+		Dim strErrSource As String
+		Dim strErrDescription As String
+		On Error GoTo ErrLabel
+		
+		Dim iDayIndex As Integer
+		
+		For iDayIndex = 1 To 7
+			chkDay.Item(iDayIndex).Text = WeekdayName(iDayIndex)
+			txtTimeFrom.Item(iDayIndex).Text = DFLT_TIME_FROM
+			txtHours.Item(iDayIndex).Text = DFLT_DURATION
+			If iDayIndex = vbSunday Or iDayIndex = vbSaturday Then
+				chkDay.Item(iDayIndex).CheckState = System.Windows.Forms.CheckState.Unchecked
+			Else
+				chkDay.Item(iDayIndex).CheckState = System.Windows.Forms.CheckState.Checked
+			End If
+			ShowOrHideTimes(iDayIndex)
+		Next iDayIndex
+ExitLabel: 
+		On Error Resume Next
+		If lErrNum <> 0 Then
+			On Error GoTo 0
+			Err.Raise(lErrNum, strErrSource, strErrDescription)
+		End If
+		Exit Sub
+ErrLabel: 
+		Select Case Err.Number
+			Case Else
+				lErrNum = Err.Number
+				strErrSource = "FBusinessHours.ShowDefaultBusDays <-- " & Err.Source
+				strErrDescription = Err.Description
+		End Select
+		Resume ExitLabel
+	End Sub
+	
 	Private Sub ShowOrHideTimes(ByVal lDayIndex As Integer)
 		Dim lErrNum As Integer
 		Dim strErrSource As String

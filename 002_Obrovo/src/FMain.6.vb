@@ -350,7 +350,7 @@ Error_Handler:
 				strType = "Summary"
 			Case enuReportType.enuWeekday
 				strType = "Weekday"
-			Case enuReportType.enuBusinessHours
+			Case 2 ' optRptType(2) is Business Hours
 				strType = "BusinessHours"
 			Case Else
 				strType = "Report"
@@ -868,7 +868,7 @@ Error_Handler:
 			Call SetFilePathInTextbox(txtOutputFile, GetOutputFilename("csv"))
 			
 			' The business-hours frame is enabled only for the business-hours report.
-			Call EnableBusinessHoursFrame(Index = enuReportType.enuBusinessHours)
+			Call EnableBusinessHoursFrame(Index = 2) ' optRptType(2) is Business Hours
 			
 Error_Handler_Exit: 
 			

@@ -1,7 +1,7 @@
 Imports System.Drawing.ContentAlignment
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
-Friend Class FRichTextBox
+Partial Friend Class FRichTextBox
 	Inherits System.Windows.Forms.Form
 	'================================================================================
 	' Constants

@@ -1,5 +1,5 @@
 Imports VB = Microsoft.VisualBasic
-Friend Class FWait
+Partial Friend Class FWait
 	Inherits System.Windows.Forms.Form
 	'================================================================================
 	' Constants

@@ -184,6 +184,9 @@ Module MGlobal
     ''' </summary>
     Private m_frmMain As FMain
 
+    Private Const e32_IDC_HAND As Integer = 32649
+    Private Const e32_SW_RESTORE As Integer = 9
+
     Private Declare Function SetCursor Lib "user32" (ByVal hCursor As Integer) As Integer
     Private Declare Function LoadCursor Lib "user32" Alias "LoadCursorA" (ByVal hInstance As Integer, ByVal lpCursorName As Integer) As Integer
     Private Declare Function ShowWindow Lib "user32" (ByVal hWnd As Integer, ByVal nCmdShow As Integer) As Integer
@@ -231,6 +234,9 @@ Module MGlobal
                 .Show()
                 .Visible = True
             End With
+
+            ' Runs the program until the main window closes
+            Application.Run(m_frmMain)
         End If
 
 Cleanup:
@@ -1024,6 +1030,13 @@ HandleError:
         strErrDescription = Err.Description
 
         Resume CleanUp
+    End Sub
+
+    ''' <summary>
+    ''' Reports the current error under the procedure name given; the caller then carries on.
+    ''' </summary>
+    Public Sub RaiseError(ByVal strProcName As String)
+        Call DisplayError(My.Application.Info.Title, Err.Number, strProcName & " <-- " & Err.Source, Err.Description)
     End Sub
 
     Public Sub DisplayError(ByVal sTitle As String, ByVal lErrNumber As Integer, ByVal sErrSource As String, ByVal sErrDescription As String, Optional ByVal bShowAbortMsg As Boolean = False)
