@@ -16,13 +16,6 @@ Friend Class CCommonDlg
     Const mMOD_NAME As String = "CCommonDlg"
 
     ' API Declares
-    Private Declare Function GetOpenFileName Lib "comdlg32.dll" Alias "GetOpenFileNameA" (ByRef pOpenfilename As OPENFILENAME) As Integer
-    Private Declare Function GetSaveFileName Lib "comdlg32.dll" Alias "GetSaveFileNameA" (ByRef pOpenfilename As OPENFILENAME) As Integer
-    ''' <summary>
-    ''' Reports why the last common dialog call failed, so it has to be read straight after that
-    ''' call returns zero.
-    ''' </summary>
-    Private Declare Function CommDlgExtendedError Lib "comdlg32.dll" () As Integer
 
 #Region "Enumerations"
 

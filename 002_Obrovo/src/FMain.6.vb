@@ -637,7 +637,7 @@ Error_Handler:
 		
 	End Sub
 	
-	Private Sub lblViewDisclaimer_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+	Private Sub lblViewDisclaimer_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblViewDisclaimer.MouseDown
 		
 		Dim lngErrNumber As Integer
 		Dim strErrSource As String
@@ -680,7 +680,7 @@ Error_Handler:
 		
 	End Sub
 	
-	Private Sub lblViewDisclaimer_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+	Private Sub lblViewDisclaimer_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblViewDisclaimer.MouseMove
 		
 		Dim lngErrNumber As Integer
 		Dim strErrSource As String
@@ -718,7 +718,7 @@ Error_Handler:
 		
 	End Sub
 	
-	Private Sub lblViewDisclaimer_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+	Private Sub lblViewDisclaimer_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblViewDisclaimer.MouseUp
 		
 		Dim lngErrNumber As Integer
 		Dim strErrSource As String

@@ -12,7 +12,7 @@ Partial Friend Class FMain
 	''' <summary>
 	''' One adapter is created per form instance and lives as long as the form.
 	''' </summary>
-	Dim MyAdapter As New OleDb.OleDbDataAdapter
+	Dim MyAdapter As New ADODB.RecordsetAdapter
 	''' <summary>
 	''' This is Nothing until a table is assigned, so any code that reads it first has to allow for
 	''' Nothing.

@@ -16,7 +16,7 @@ Public Class FPreviewReport
 	Private m_fCancelled As Boolean
     Private m_enuViewType As MGlobal.enuViewType
 	Private m_lPrevItem As Integer
-    Private MyAdapter As New OleDb.OleDbDataAdapter
+    Private MyAdapter As New ADODB.RecordsetAdapter
     Private MyTable As New DataTable
 
     Public Sub New()

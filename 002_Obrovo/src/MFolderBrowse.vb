@@ -6,7 +6,6 @@ Module MFolderBrowse
 	Private Const mMOD_NAME As String = "MFolderBrowse"
 
 	' Browse for folder:
-	Private Declare Function MakeSureDirectoryPathExists Lib "IMAGEHLP.DLL"  (ByVal DirPAth As String) As Integer
 	Private Declare Function SHBrowseForFolder Lib "shell32" (ByRef lpbi As BrowseInfo) As Integer
 	Private Declare Function SHGetPathFromIDList Lib "shell32"  (ByVal pidList As Integer, ByVal lpBuffer As String) As Integer
 	Private Declare Function lstrcat Lib "kernel32" Alias "lstrcatA" (ByVal lpString1 As String, ByVal lpString2 As String) As Integer

@@ -187,13 +187,6 @@ Module MGlobal
     Private Const e32_IDC_HAND As Integer = 32649
     Private Const e32_SW_RESTORE As Integer = 9
 
-    Private Declare Function SetCursor Lib "user32" (ByVal hCursor As Integer) As Integer
-    Private Declare Function LoadCursor Lib "user32" Alias "LoadCursorA" (ByVal hInstance As Integer, ByVal lpCursorName As Integer) As Integer
-    Private Declare Function ShowWindow Lib "user32" (ByVal hWnd As Integer, ByVal nCmdShow As Integer) As Integer
-    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
-    Private Declare Function IsIconic Lib "user32" (ByVal hWnd As Integer) As Integer
-    Private Declare Function SetForegroundWindow Lib "user32" (ByVal hWnd As Integer) As Integer
-    Private Declare Function OleTranslateColor Lib "OLEPRO32.DLL" (ByVal OLE_COLOR As Integer, ByVal HPALETTE As Integer, ByRef pccolorref As Integer) As Integer
 
     Public Sub Main()
         ' Error handler

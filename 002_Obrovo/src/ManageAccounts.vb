@@ -25,7 +25,7 @@ Public Class ManageAccounts
    ''' Has no select command. It is used only for its overload that fills a DataTable from an ADODB
    ''' recordset.
    ''' </summary>
-   Dim MyAdapter As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter
+   Dim MyAdapter As ADODB.RecordsetAdapter = New ADODB.RecordsetAdapter
    Dim MyTable As DataTable = New DataTable
 
    '---------------------------------------------------------------------

@@ -23,7 +23,7 @@ Friend Class ManageInvoices
 	''' The same adapter and table back the grid for the life of the form. Every refresh clears and
 	''' refills MyTable.
 	''' </summary>
-	Private MyAdapter As New OleDbDataAdapter
+	Private MyAdapter As New ADODB.RecordsetAdapter
 	Private MyTable As New DataTable
 	Public Sub Initialise(ByVal oRS As ADODB.Recordset)
 		Dim lngErrNum As Integer

@@ -21,7 +21,7 @@ Public Class SelectProfiles
     Dim m_fCancelled As Boolean
     Dim m_enuViewType As enuViewType
     Dim m_lPrevItem As Integer
-    Private MyAdapter As New System.Data.OleDb.OleDbDataAdapter
+    Private MyAdapter As New ADODB.RecordsetAdapter
     Private MyTable As New DataTable
     Dim SelectedRowIndex As Integer = 0
     ''' <summary>

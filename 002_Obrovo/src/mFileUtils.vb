@@ -63,37 +63,15 @@ Private Declare Function GetFileVersionInfo _
   ByVal lHandle As Integer, _
   ByVal lLen As Integer, _
   ByRef lpData As Byte) As Integer
-''' <summary>
-''' The handle from _lopen is closed with the matching _lclose declared below as CloseFile. Mode 0
-''' opens the file for reading.
-''' </summary>
-Private Declare Function OpenFile _
-  Lib "kernel32" Alias "_lopen" _
-  (ByVal strPathName As String, _
-  ByVal lReadWrite As Integer) As Integer
-Private Declare Function GetFileTime _
-  Lib "kernel32" _
-  (ByVal lFileHandle As Integer, _
-  ByRef ftLastModTime As FILETIME, _
-  ByRef ftLastAccessTime As FILETIME, _
-  ByRef ftLastWriteTime As FILETIME) As Integer
-Private Declare Function FileTimeToLocalFileTime Lib "kernel32" (ByRef ftUTCFileTime As FILETIME, ByRef ftLocatFileTime As FILETIME) As Integer
-Private Declare Function FileTimeToSystemTime _
-  Lib "kernel32" _
-  (ByRef ftFileTime As FILETIME, _
-  ByRef stSystemTime As SYSTEMTIME) As Integer
-Private Declare Function CloseFile Lib "kernel32" Alias "_lclose" (ByVal lFileHandle As Integer) As Integer
 Public Declare Function LoadLibrary Lib "kernel32" Alias "LoadLibraryA" (ByVal lpLibFileName As String) As Integer
 Public Declare Function GetProcAddress Lib "kernel32" (ByVal hModule As Integer, ByVal lpProcName As String) As Integer
 Public Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As Integer) As Integer
 Private Declare Function StrFormatByteSize Lib "shlwapi" Alias "StrFormatByteSizeA" (ByVal dw As Integer, ByVal pszBuf As String, ByRef cchBuf As Integer) As String
-Private Declare Function PathFileExists Lib "shlwapi.dll" Alias "PathFileExistsA" (ByVal pszPath As String) As Integer
 Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
 Private Declare Function GetShortPathName Lib "kernel32" Alias "GetShortPathNameA" (ByVal lpszLongPath As String, ByVal lpszShortPath As String, ByVal cchBuffer As Integer) As Integer
 Private Declare Function GetLongPathName Lib "kernel32" Alias "GetLongPathNameA" (ByVal lpszShortPath As String, ByVal lpszLongPath As String, ByVal cchBuffer As Integer) As Integer
 Private Declare Function GetTempPath_API Lib "kernel32" Alias "GetTempPathA" (ByVal nBufferLength As Integer, ByVal lpBuffer As String) As Integer
 Private Declare Function GetTempFileName_API Lib "kernel32" Alias "GetTempFileNameA" (ByVal lpszPath As String, ByVal lpPrefixString As String, ByVal wUnique As Integer, ByVal lpTempFileName As String) As Integer
-Private Declare Function PathCompactPath Lib "shlwapi.dll" Alias "PathCompactPathA" (ByVal hDC As Integer, ByVal pszPath As String, ByVal dx As Integer) As Integer
 Private Declare Function PathCompactPathEx Lib "shlwapi.dll" Alias "PathCompactPathExA" (ByVal pszOut As String, ByVal pszSrc As String, ByVal cchMax As Integer, ByVal dwFlags As Integer) As Integer
 Private Declare Function SearchTreeForFile Lib "IMAGEHLP.DLL" (ByVal lpRootPath As String, ByVal lpInputName As String, ByVal lpOutputName As String) As Integer
 
