@@ -6,6 +6,9 @@ Friend Module DialogAnswers
     ''' <summary>Captions and texts of the message boxes and captions of the dialogs answered since the last Answer call.</summary>
     Friend Seen As New List(Of String)
 
+    ''' <summary>The timer of the last Answer call; a new call replaces it.</summary>
+    Private m_oTimer As Timer
+
     ''' <summary>
     ''' Answers the next modal windows, in order, with the answers given; later ones get the last answer.
     ''' An answer is a DialogResult, or the file path (String) that a file dialog returns with OK.
@@ -13,9 +16,10 @@ Friend Module DialogAnswers
     Friend Sub Answer(ParamArray aAnswers() As Object)
         Dim oQueue As New Queue(Of Object)(aAnswers)
         Dim oFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim oTimer As New Timer With {.Interval = 100}
+        If m_oTimer IsNot Nothing Then m_oTimer.Dispose()
+        m_oTimer = New Timer With {.Interval = 100}
         Seen.Clear()
-        AddHandler oTimer.Tick, Sub()
+        AddHandler m_oTimer.Tick, Sub()
                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                         If f.Modal AndAlso f.Visible Then
                                             Seen.Add(f.Text & "|" & String.Join("|", f.GetType().GetFields(oFlags).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(f))))
@@ -31,6 +35,6 @@ Friend Module DialogAnswers
                                         End If
                                     Next
                                 End Sub
-        oTimer.Start()
+        m_oTimer.Start()
     End Sub
 End Module

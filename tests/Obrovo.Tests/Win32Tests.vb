@@ -80,7 +80,7 @@ Public Class Win32Tests
         Assert.Contains(DialogAnswers.Seen, Function(s) s.StartsWith("Save Report As..."))
 
         oDialog.FileName = "obrovo-test.csv"
-        DialogAnswers.Answer(DialogResult.OK)
+        DialogAnswers.Answer(Path.Combine(Path.GetTempPath(), "obrovo-test.csv"))
         oDialog.ShowSave()
         Assert.Equal(Path.Combine(Path.GetTempPath(), "obrovo-test.csv"), oDialog.FileName)
     End Sub
