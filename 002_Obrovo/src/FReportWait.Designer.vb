@@ -51,7 +51,6 @@ Partial Class FReportWait
         Me.fraStatus.SuspendLayout()
         Me.SuspendLayout()
         Me.ToolTip1.Active = True
-        CType(Me.gifProgress, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Text = "Please Wait..."
         Me.ClientSize = New System.Drawing.Size(500, 294)
@@ -177,7 +176,6 @@ Partial Class FReportWait
         Me.Frame1.Controls.Add(lblStatus)
         Me.Picture1.Controls.Add(Label1)
         Me.fraStatus.Controls.Add(cmdCancel)
-        CType(Me.gifProgress, System.ComponentModel.ISupportInitialize).EndInit()
         Me.Frame1.ResumeLayout(False)
         Me.Picture1.ResumeLayout(False)
         Me.fraStatus.ResumeLayout(False)

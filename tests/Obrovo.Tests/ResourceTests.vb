@@ -24,20 +24,22 @@ Public Class ResourceTests
                 If frm IsNot Nothing Then frm.Dispose()
             End Try
         Next
-        Assert.Empty(oFailed)
+        Assert.True(oFailed.Count = 0, String.Join(vbLf, oFailed))
     End Sub
 
     ''' <summary>Each help window, opened as the program opens it, shows its file with the version and the program's date filled in.</summary>
     <Fact>
     Public Sub HelpWindowsFillVersionAndDate()
-        Dim strDate As String = File.GetLastWriteTime(GetAppPath() & "Obrovo.exe").ToString("dd/MM/yyyy")
+        Dim strDate As String = File.GetLastWriteTime(GetType(FMain).Assembly.Location).ToString("dd/MM/yyyy")
         MGlobal.strApplicationVersion = "3.0.0"
         For Each strFile In {"UserInstructions.rtf", "FAQs.rtf", "AdvBusHours.rtf", "Disclaimer.rtf"}
             Dim frm As New FRichTextBox
             Try
                 frm.Initialise("Help", GetAppPath() & strFile, 0, 5000, 10000)
+                DialogAnswers.Answer(DialogResult.OK)
                 frm.Show()
                 Application.DoEvents()
+                Assert.Empty(DialogAnswers.Seen)
                 Assert.Contains("Version 3.0.0, built " & strDate, frm.rtbDataFromFile.Text)
                 If strFile = "Disclaimer.rtf" Then Assert.Contains(MGlobal.TEXT_DISCLAIMER, frm.rtbDataFromFile.Text)
             Finally
