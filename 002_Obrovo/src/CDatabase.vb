@@ -24,7 +24,7 @@ Partial Friend Class CDatabase
 
 	Private mlFieldPos_a() As Integer           ' Used in ProcessInvoice as temp storage for field positions
 	Private mstrCurrentReportSQL As String      ' Used in IFRCommon, common vars
-	Private mbNoWriteAccess As Boolean          ' T if database is in read-only mode, for whatever reason (invalid password, expired grace period, whatever)
+	Private Shared mbNoWriteAccess As Boolean   ' T if database is in read-only mode, for whatever reason (invalid password, expired grace period, whatever); shared, so every later g_oDB keeps the start-up check's result
 
 	Public ReadOnly Property bNoWriteAccess() As Boolean
 		Get
