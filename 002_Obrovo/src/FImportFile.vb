@@ -277,9 +277,7 @@ procError:
 								strInvNo = avDetails(1)
 								If g_oDB.IsInvoiceLoaded(strAcctNo, strStartDateStd, strEndDateStd, lInvID) Then
 									dblRemoveStart = VB.DateAndTime.Timer
-									' Answering the dialog re-activates the form. The Activated
-									' handler only starts ImportFile while this count is 0, so the
-									' import is not started a second time.
+									' The Shown handler starts ImportFile only while this count is 0.
 									I_YesNoCount = 1
 
 									If Not YesNoBox("The selected Invoice file has already been imported.  Would you like to remove the imported data and re-import from the invoice file?" & vbCrLf & vbCrLf & _
@@ -851,7 +849,7 @@ procError:
 		Resume PROC_EXIT
 	End Sub
 	
-	Private Sub FImportFile_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+	Private Sub FImportFile_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Shown
 		Const mTHIS_PROC As String = "Form_Activate"
 		
 		Dim lErrNumber As Integer
@@ -866,8 +864,7 @@ procError:
 
 		Select Case m_enuImportMode
 			Case enuImportMode.enuImportFile
-				' The work starts on activation. The count check stops a dialog's re-activation
-				' from starting a second import.
+				' The work starts once, when the form is first shown.
 				If I_YesNoCount = 0 Then Call ImportFile()
 			Case Else
 				Call ArchiveInvoices()
@@ -994,7 +991,7 @@ procError:
 		Dim dblTripsStartTime As Double
 		Dim dblSecondsElapsed As Double
 		Dim dblSecondsRemaining As Double
-		Dim lAcctNo As Integer
+		Dim lAcctNo As String
 		Dim lInvNo As String
 		Dim strInvStart As String
 		Dim strInvEnd As String
@@ -1140,7 +1137,7 @@ procError:
 								g_oDB.SetFileField(avFields, CDatabase.enuFieldRef.efrTRIP_FleetID, "" & .Fields("FleetID").Value)
 								g_oDB.SetFileField(avFields, CDatabase.enuFieldRef.efrTRIP_GantryStart, "" & .Fields("GantryStart").Value)
 								g_oDB.SetFileField(avFields, CDatabase.enuFieldRef.efrTRIP_GantryEnd, "" & .Fields("GantryEnd").Value)
-								g_oDB.SetFileField(avFields, CDatabase.enuFieldRef.efrTRIP_EndDate, "" & .Fields("EndDate").Value)
+								g_oDB.SetFileField(avFields, CDatabase.enuFieldRef.efrTRIP_EndDate, VB6.Format("" & .Fields("EndDate").Value, "yyyymmddhhnnss"))
 								g_oDB.SetFileField(avFields, CDatabase.enuFieldRef.efrTRIP_TollWay, "" & .Fields("TollWay").Value)
 								strLineDetails = strLineDetails & Join(avFields, ",") & vbCrLf
 

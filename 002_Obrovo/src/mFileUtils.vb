@@ -397,12 +397,12 @@ Public Function GetFilePath(ByVal strFileAndPath As String) As String
     Dim strErrDescription As String
 
 
-    strTmp = StrReverse(strFileAndPath)
+    strTmp = StrReverse(Replace(strFileAndPath, "/", "\"))
 
     ' look for file part
     lPos = InStr(1, strTmp, "\")
     ' The string is reversed so that the first backslash found is the last one in the path. Mid
-    ' keeps it, so "C:\dir\a.txt" gives "C:\dir\". Without any separator it returns Nothing.
+    ' keeps it, so "C:\dir\a.txt" gives "C:\dir\" and "/dir/a.txt" gives "\dir\". Without any separator it returns Nothing.
     If lPos > 0 Then Return StrReverse(Mid(strTmp, lPos))
 
     ' just drive letter?
@@ -446,11 +446,11 @@ Public Function GetFileName(ByVal strFileAndPath As String) As String
     ' ini
     Dim strTmp As String
 
-    strTmp = StrReverse(strFileAndPath)
+    strTmp = StrReverse(Replace(strFileAndPath, "/", "\"))
 
     ' look for file part
     lPos = InStr(1, strTmp, "\")
-    ' "C:\dir\a.txt" and "C:a.txt" both give "a.txt". A path ending in a backslash gives an empty
+    ' "C:\dir\a.txt", "/dir/a.txt" and "C:a.txt" all give "a.txt". A path ending in a separator gives an empty
     ' string.
     If lPos > 0 Then Return StrReverse(Left(strTmp, lPos - 1))
 
