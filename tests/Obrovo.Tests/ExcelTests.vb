@@ -8,7 +8,7 @@ Public Class ExcelTests
     Private Const SORT As String = "AcctNo, FleetID, eTagSerial, LPN"
 
     ''' <summary>
-    ''' Loads one invoice of account 98765 with three trips in March 2024: eTag TAG9 (fleet F1) on
+    ''' Loads into a fresh database one invoice of account 98765 with three trips in March 2024: eTag TAG9 (fleet F1) on
     ''' Tue 5/3 08:30 ($4.40, GST $0.40) and Sat 9/3 20:00 ($6.60, GST $0.60, fee $0.55, GST $0.05),
     ''' eTag TAG8 (fleet F2) on Wed 6/3 12:00 ($2.20, GST $0.20). Then runs the report query as
     ''' cmdCreateReport_Click does and the FMain generator strGenerator with the arguments
@@ -17,8 +17,7 @@ Public Class ExcelTests
     ''' </summary>
     Private Shared Function MakeWorkbook(ByVal enuType As enuReportType, ByVal strGenerator As String, ByVal strAdvBusDays As String, ParamArray aMore() As Object) As Dictionary(Of String, Dictionary(Of String, String))
         Dim strFile As String = Path.Combine(Path.GetTempPath(), "obrovo-" & Guid.NewGuid().ToString("N") & ".xls")
-        g_oDB = New CDatabase
-        g_oDB.Initialise()
+        DatabaseTests.FreshDatabase()
         Dim lInvID As Integer = g_oDB.AddInvoiceDetails(ACCOUNT, "INV98765", "01-Mar-2024 00:00:00", "31-Mar-2024 00:00:00", "test.txt")
         Try
             Dim lTag9 As Integer = g_oDB.AddETagDetails(ACCOUNT, "TAG9", "ABC123", "NSW", "F1")
@@ -45,7 +44,6 @@ Public Class ExcelTests
             Next
             Return oBook
         Finally
-            g_oDB.RemoveInvoiceDetails(lInvID)
             File.Delete(strFile)
         End Try
     End Function
