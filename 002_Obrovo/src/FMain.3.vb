@@ -323,7 +323,6 @@ Partial Friend Class FMain
                 If VB.Right(l_strTotalRow, 1) = "," Then l_strTotalRow = VB.Left(l_strTotalRow, Len(l_strTotalRow) - 1)
 
 
-                m_oProfile = New CProfile
 
                 '## Total blank row for columns
                 l_strTotalRow = l_strTotalRow & vbNewLine & New String(","c, n)
