@@ -342,7 +342,7 @@ ErrLabel:
         ' memory, etc.
         '~~~~~~~~~~~~~~~~~~~~~~~~~~
 
-        m_frmInstructions = New FRichTextBox
+        If m_frmInstructions Is Nothing Then m_frmInstructions = New FRichTextBox
         m_frmInstructions.Close()
 
         Dim oMousePtr As CMousePtr

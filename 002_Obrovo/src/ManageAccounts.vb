@@ -272,7 +272,7 @@ ErrLabel:
       Dim strItem As String
       Dim strTemp As String = String.Empty
       For Each strItem In strList2
-         strTemp += strItem & Environment.NewLine
+         strTemp += strItem & vbCrLf
       Next
 
 

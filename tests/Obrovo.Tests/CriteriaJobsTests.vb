@@ -32,6 +32,25 @@ Public Class CriteriaJobsTests
         oTimer.Start()
     End Sub
 
+    ''' <summary>
+    ''' Runs a test on a thread of its own, whose windows no answering timer left by another test
+    ''' reaches, and passes on its failure.
+    ''' </summary>
+    Private Shared Sub OnOwnThread(ByVal oTest As Action)
+        Dim oFailure As Runtime.ExceptionServices.ExceptionDispatchInfo = Nothing
+        Dim oThread As New Threading.Thread(Sub()
+                                                Try
+                                                    oTest()
+                                                Catch ex As Exception
+                                                    oFailure = Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex)
+                                                End Try
+                                            End Sub)
+        oThread.SetApartmentState(Threading.ApartmentState.STA)
+        oThread.Start()
+        oThread.Join()
+        If oFailure IsNot Nothing Then oFailure.Throw()
+    End Sub
+
     ''' <summary>Answers a message box with OK or No.</summary>
     Private Shared ReadOnly AnswerOK As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
     Private Shared ReadOnly AnswerNo As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.No
@@ -53,32 +72,34 @@ Public Class CriteriaJobsTests
     ''' <summary>The e-Tag List opens every tag ticked; OK with all 11 asks first (No keeps the dialog), then the ticked tags fill the box; Cancel changes nothing.</summary>
     <Fact>
     Public Sub ListButtonsFillTheIdBoxesWithTheTickedRows()
-        Dim oSeen As New List(Of String)
-        Dim strSql As String = "INSERT INTO Invoices VALUES (1, 'A1', 'INV1', date('now'), date('now'), 'inv1.txt');"
-        Dim aTicked() As Boolean = {}
-        For i As Integer = 1 To 11
-            strSql &= String.Format("INSERT INTO eTagDetails VALUES ({0}, 'A1', 'T{0:00}', 'L{0}', 'NSW', '');", i)
-        Next
-        Using oForm As FMain = StartMain(strSql)
-            OnDialogs(oSeen, Sub(f) CType(f, ManageAccounts).cmdUpdate.PerformClick(), AnswerNo,
-                      Sub(f)
-                          Dim oList As ManageAccounts = f
-                          aTicked = oList.grdViewAccounts.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CBool(r.Cells(0).Value)).ToArray()
-                          oList.cmdSelNone.PerformClick()
-                          oList.grdViewAccounts.Rows(2).Cells(0).Value = True
-                          oList.grdViewAccounts.Rows(0).Cells(0).Value = True
-                          oList.cmdUpdate.PerformClick()
-                      End Sub)
-            Press(oForm._cmdLookupIDs_3)
-            Assert.Equal(Enumerable.Repeat(True, 11), aTicked)
-            Assert.Equal({"T01", "T03"}, oForm.txtTags.Text.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries))
-            Assert.StartsWith("All Known e-Tag Serial Numbers|To minimise the report generation time, it is recommended that a maximum of 10 attributes be selected." & vbNewLine & vbNewLine & "Would you like to continue with the 11 selected attributes?", oSeen(1))
+        OnOwnThread(Sub()
+            Dim oSeen As New List(Of String)
+            Dim strSql As String = "INSERT INTO Invoices VALUES (1, 'A1', 'INV1', date('now'), date('now'), 'inv1.txt');"
+            Dim aTicked() As Boolean = {}
+            For i As Integer = 1 To 11
+                strSql &= String.Format("INSERT INTO eTagDetails VALUES ({0}, 'A1', 'T{0:00}', 'L{0}', 'NSW', '');", i)
+            Next
+            Using oForm As FMain = StartMain(strSql)
+                OnDialogs(oSeen, Sub(f) CType(f, ManageAccounts).cmdUpdate.PerformClick(), AnswerNo,
+                          Sub(f)
+                              Dim oList As ManageAccounts = f
+                              aTicked = oList.grdViewAccounts.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CBool(r.Cells(0).Value)).ToArray()
+                              oList.cmdSelNone.PerformClick()
+                              oList.grdViewAccounts.Rows(2).Cells(0).Value = True
+                              oList.grdViewAccounts.Rows(0).Cells(0).Value = True
+                              oList.cmdUpdate.PerformClick()
+                          End Sub)
+                Press(oForm._cmdLookupIDs_3)
+                Assert.Equal(Enumerable.Repeat(True, 11), aTicked)
+                Assert.Equal({"T01", "T03"}, oForm.txtTags.Text.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries))
+                Assert.StartsWith("All Known e-Tag Serial Numbers|To minimise the report generation time, it is recommended that a maximum of 10 attributes be selected." & vbNewLine & vbNewLine & "Would you like to continue with the 11 selected attributes?", oSeen(1))
 
-            OnDialogs(oSeen, Sub(f) CType(f, ManageAccounts).cmdCancel.PerformClick())
-            Press(oForm._cmdLookupIDs_2)
-            Assert.Equal("(ALL)", oForm.txtLPNs.Text)
-            Assert.StartsWith("All Known Licence Plate Numbers|", oSeen(3))
-        End Using
+                OnDialogs(oSeen, Sub(f) CType(f, ManageAccounts).cmdCancel.PerformClick())
+                Press(oForm._cmdLookupIDs_2)
+                Assert.Equal("(ALL)", oForm.txtLPNs.Text)
+                Assert.StartsWith("All Known Licence Plate Numbers|", oSeen(3))
+            End Using
+                    End Sub)
     End Sub
 
     ''' <summary>Entering an ID box clears "(ALL)"; leaving it drops blanks and repeats and sorts the rest, or puts "(ALL)" back.</summary>
@@ -147,63 +168,67 @@ Public Class CriteriaJobsTests
     ''' </summary>
     <Fact>
     Public Sub AdvancedHoursReachTheMainWindowOnOKOnly()
-        Dim oSeen As New List(Of String)
-        Dim aFirst() As String = {}, aSecond() As String = {}, aThird() As String = {}
-        Dim strDates As String = ""
-        Using oForm As FMain = StartMain()
-            oForm._optRptType_2.Checked = True
-            oForm._optBusHours_1.Checked = True
-            OnDialogs(oSeen, Sub(f)
-                                 Dim oHours As FBusinessHours = f
-                                 aFirst = Days(oHours)
-                                 oHours._chkDay_1.CheckState = CheckState.Checked
-                                 oHours.ActiveControl = oHours._txtTimeFrom_1
-                                 oHours._txtTimeFrom_1.Text = "22:00"
-                                 oHours.ActiveControl = oHours._txtHours_1
-                                 oHours._txtHours_1.Text = "8"
-                                 oHours.ActiveControl = oHours.txtNonBusHours
-                                 oHours.txtNonBusHours.Text = "2/1/2025"
-                                 oHours.dtpBusinessDay.Value = New Date(2024, 12, 25)
-                                 oHours.cmdAddNonBusHours.PerformClick()
-                                 oHours.ActiveControl = oHours.cmdOK
-                                 oHours.cmdOK.PerformClick()
+        OnOwnThread(Sub()
+            Dim oSeen As New List(Of String)
+            Dim aFirst() As String = {}, aSecond() As String = {}, aThird() As String = {}
+            Dim strDates As String = ""
+            Using oForm As FMain = StartMain()
+                oForm._optRptType_2.Checked = True
+                oForm._optBusHours_1.Checked = True
+                OnDialogs(oSeen, Sub(f)
+                                     Dim oHours As FBusinessHours = f
+                                     aFirst = Days(oHours)
+                                     oHours._chkDay_1.CheckState = CheckState.Checked
+                                     oHours.ActiveControl = oHours._txtTimeFrom_1
+                                     oHours._txtTimeFrom_1.Text = "22:00"
+                                     oHours.ActiveControl = oHours._txtHours_1
+                                     oHours._txtHours_1.Text = "8"
+                                     oHours.ActiveControl = oHours.txtNonBusHours
+                                     oHours.txtNonBusHours.Text = "2/1/2025"
+                                     oHours.dtpBusinessDay.Value = New Date(2024, 12, 25)
+                                     oHours.cmdAddNonBusHours.PerformClick()
+                                     oHours.ActiveControl = oHours.cmdOK
+                                     oHours.cmdOK.PerformClick()
+                                 End Sub)
+                oForm.cmdSetAdvBusHours.PerformClick()
+                OnDialogs(oSeen, Sub(f)
+                                     Dim oHours As FBusinessHours = f
+                                     aSecond = Days(oHours)
+                                     strDates = oHours.txtNonBusHours.Text
+                                     oHours._chkDay_2.CheckState = CheckState.Unchecked
+                                     oHours.cmdCancel.PerformClick()
+                                 End Sub)
+                oForm.cmdSetAdvBusHours.PerformClick()
+                OnDialogs(oSeen, Sub(f)
+                                 aThird = Days(f)
+                                 CType(f, FBusinessHours).cmdCancel.PerformClick()
                              End Sub)
-            oForm.cmdSetAdvBusHours.PerformClick()
-            OnDialogs(oSeen, Sub(f)
-                                 Dim oHours As FBusinessHours = f
-                                 aSecond = Days(oHours)
-                                 strDates = oHours.txtNonBusHours.Text
-                                 oHours._chkDay_2.CheckState = CheckState.Unchecked
-                                 oHours.cmdCancel.PerformClick()
-                             End Sub)
-            oForm.cmdSetAdvBusHours.PerformClick()
-            OnDialogs(oSeen, Sub(f)
-                             aThird = Days(f)
-                             CType(f, FBusinessHours).cmdCancel.PerformClick()
-                         End Sub)
-            oForm.cmdSetAdvBusHours.PerformClick()
-        End Using
-        Assert.Equal(DefaultDays, aFirst)
-        Assert.Equal({"True,22:00,8.0,06:00 (Mon"}.Concat(DefaultDays.Skip(1)), aSecond)
-        Assert.Equal("25/12/2024" & vbCrLf & "02/01/2025", strDates)
-        Assert.Equal(aSecond, aThird)
+                oForm.cmdSetAdvBusHours.PerformClick()
+            End Using
+            Assert.Equal(DefaultDays, aFirst)
+            Assert.Equal({"True,22:00,8.0,06:00 (Mon"}.Concat(DefaultDays.Skip(1)), aSecond)
+            Assert.Equal("25/12/2024" & vbCrLf & "02/01/2025", strDates)
+            Assert.Equal(aSecond, aThird)
+                    End Sub)
     End Sub
 
     ''' <summary>A List button with nothing to list says why: invoices without Fleet IDs, or no invoice at all (the offer to import one declined).</summary>
     <Fact>
     Public Sub ListButtonsWithoutDataSayWhy()
-        Dim oSeen As New List(Of String)
-        Using oForm As FMain = StartMain("INSERT INTO Invoices VALUES (1, 'A1', 'INV1', date('now'), date('now'), 'inv1.txt');")
-            OnDialogs(oSeen, AnswerOK)
-            Press(oForm._cmdLookupIDs_1)
-            g_oDB.RemoveInvoiceDetails(1)
-            OnDialogs(oSeen, AnswerNo)
-            Press(oForm._cmdLookupIDs_0)
-            Assert.Equal("(ALL)", oForm.txtAcctID.Text)
-        End Using
-        Assert.Equal({"All Known Fleet IDs|No data available.  Although an invoice has been imported, it does not contain any Fleet IDs.",
-                      "All Known Accounts|No data available.  Please ensure that at least one invoice has been imported before attempting to create a report." & vbNewLine & vbNewLine & "Would you like to import an invoice now?"},
-                     oSeen.Select(Function(s) String.Join("|", s.Split("|"c).Take(2))))
+        OnOwnThread(Sub()
+            Dim oSeen As New List(Of String)
+            Using oForm As FMain = StartMain("INSERT INTO Invoices VALUES (1, 'A1', 'INV1', date('now'), date('now'), 'inv1.txt');")
+                OnDialogs(oSeen, AnswerOK)
+                Press(oForm._cmdLookupIDs_1)
+                g_oDB.RemoveInvoiceDetails(1)
+                OnDialogs(oSeen, AnswerNo)
+                Press(oForm._cmdLookupIDs_0)
+                Assert.Equal("(ALL)", oForm.txtAcctID.Text)
+            End Using
+            Assert.Equal({"All Known Fleet IDs|No data available.  Although an invoice has been imported, it does not contain any Fleet IDs.",
+                          "All Known Accounts|No data available.  Please ensure that at least one invoice has been imported before attempting to create a report." & vbNewLine & vbNewLine & "Would you like to import an invoice now?"},
+                         oSeen.Select(Function(s) String.Join("|", s.Split("|"c).Take(2))))
+                    End Sub)
     End Sub
 
     ''' <summary>
@@ -213,56 +238,58 @@ Public Class CriteriaJobsTests
     ''' </summary>
     <Fact>
     Public Sub AdvancedHoursRefuseWhatTheyCannotTake()
-        Dim oSeen As New List(Of String)
-        Dim oTips As New List(Of String)
-        Dim aDefaults() As String = {}
-        Dim bStaysOpen As Boolean
-        Dim strHelp As String = ""
-        Using oForm As FMain = StartMain()
-            oForm._optRptType_2.Checked = True
-            oForm._optBusHours_1.Checked = True
-            OnDialogs(oSeen, Sub(f)
-                                 Dim oHours As FBusinessHours = f
-                                 ' Puts the text in the box, leaves it for OK and notes the tip if the focus stays.
-                                 Dim Enter = Sub(oBox As TextBox, strText As String)
-                                                 oHours.ActiveControl = oBox
-                                                 oBox.Text = strText
-                                                 oHours.ActiveControl = oHours.cmdOK
-                                                 If oHours.ActiveControl Is oBox Then oTips.Add(oHours.ToolTip1.GetToolTip(oBox))
-                                             End Sub
-                                 For i As Integer = 2 To 6
-                                     oHours.chkDay(i).CheckState = CheckState.Unchecked
-                                 Next
-                                 oHours.cmdOK.PerformClick()
-                                 bStaysOpen = oHours.Visible
-                                 oHours._chkDay_3.CheckState = CheckState.Checked
-                                 Enter(oHours._txtTimeFrom_3, "24:30")
-                                 Enter(oHours._txtTimeFrom_3, "07:00")
-                                 For Each strHours In {"x", "0", "24.5", "9"}
-                                     Enter(oHours._txtHours_3, strHours)
-                                 Next
-                                 For Each strDates In {"31/02/2024", "1/1/1970", ""}
-                                     Enter(oHours.txtNonBusHours, strDates)
-                                 Next
-                                 oHours.cmdReturnToDflt.PerformClick()
-                                 aDefaults = Days(oHours)
-                                 oHours.cmdInstructions.PerformClick()
-                                 strHelp = String.Join("|", Application.OpenForms.OfType(Of FRichTextBox)().Select(Function(x) x.Text))
-                                 oHours.cmdCancel.PerformClick()
-                             End Sub, AnswerOK)
-            oForm.cmdSetAdvBusHours.PerformClick()
-        End Using
-        Assert.StartsWith("Obrovo Invoice Manager - Set Advanced Business Hours|Please ensure that at least one day is selected as a business day.", oSeen(1))
-        Assert.True(bStaysOpen)
-        Assert.Equal({"Please ensure that the time is entered in 24-hour format (eg 16:30 for 4:30pm).",
-                      "Please ensure that a valid number has been entered with up to 1 decimal place.",
-                      "Please ensure that the Duration is set as a positive number greater than zero.",
-                      "Please ensure that the Duration is less than 24 hours.",
-                      "Please ensure that only valid dates are entered (issue with '31/02/2024').",
-                      "Please ensure that only valid dates are entered (issue with '1/1/1970')."}, oTips)
-        Assert.Equal(DefaultDays, aDefaults)
-        Assert.Contains("Invoice Manager - Advanced Business Hours", strHelp)
-        Assert.DoesNotContain(Application.OpenForms.OfType(Of FRichTextBox)(), Function(x) x.Visible)
+        OnOwnThread(Sub()
+            Dim oSeen As New List(Of String)
+            Dim oTips As New List(Of String)
+            Dim aDefaults() As String = {}
+            Dim bStaysOpen As Boolean
+            Dim strHelp As String = ""
+            Using oForm As FMain = StartMain()
+                oForm._optRptType_2.Checked = True
+                oForm._optBusHours_1.Checked = True
+                OnDialogs(oSeen, Sub(f)
+                                     Dim oHours As FBusinessHours = f
+                                     ' Puts the text in the box, leaves it for OK and notes the tip if the focus stays.
+                                     Dim Enter = Sub(oBox As TextBox, strText As String)
+                                                     oHours.ActiveControl = oBox
+                                                     oBox.Text = strText
+                                                     oHours.ActiveControl = oHours.cmdOK
+                                                     If oHours.ActiveControl Is oBox Then oTips.Add(oHours.ToolTip1.GetToolTip(oBox))
+                                                 End Sub
+                                     For i As Integer = 2 To 6
+                                         oHours.chkDay(i).CheckState = CheckState.Unchecked
+                                     Next
+                                     oHours.cmdOK.PerformClick()
+                                     bStaysOpen = oHours.Visible
+                                     oHours._chkDay_3.CheckState = CheckState.Checked
+                                     Enter(oHours._txtTimeFrom_3, "24:30")
+                                     Enter(oHours._txtTimeFrom_3, "07:00")
+                                     For Each strHours In {"x", "0", "24.5", "9"}
+                                         Enter(oHours._txtHours_3, strHours)
+                                     Next
+                                     For Each strDates In {"31/02/2024", "1/1/1970", ""}
+                                         Enter(oHours.txtNonBusHours, strDates)
+                                     Next
+                                     oHours.cmdReturnToDflt.PerformClick()
+                                     aDefaults = Days(oHours)
+                                     oHours.cmdInstructions.PerformClick()
+                                     strHelp = String.Join("|", Application.OpenForms.OfType(Of FRichTextBox)().Select(Function(x) x.Text))
+                                     oHours.cmdCancel.PerformClick()
+                                 End Sub, AnswerOK)
+                oForm.cmdSetAdvBusHours.PerformClick()
+            End Using
+            Assert.StartsWith("Obrovo Invoice Manager - Set Advanced Business Hours|Please ensure that at least one day is selected as a business day.", oSeen(1))
+            Assert.True(bStaysOpen)
+            Assert.Equal({"Please ensure that the time is entered in 24-hour format (eg 16:30 for 4:30pm).",
+                          "Please ensure that a valid number has been entered with up to 1 decimal place.",
+                          "Please ensure that the Duration is set as a positive number greater than zero.",
+                          "Please ensure that the Duration is less than 24 hours.",
+                          "Please ensure that only valid dates are entered (issue with '31/02/2024').",
+                          "Please ensure that only valid dates are entered (issue with '1/1/1970')."}, oTips)
+            Assert.Equal(DefaultDays, aDefaults)
+            Assert.Contains("Invoice Manager - Advanced Business Hours", strHelp)
+            Assert.DoesNotContain(Application.OpenForms.OfType(Of FRichTextBox)(), Function(x) x.Visible)
+                    End Sub)
     End Sub
 
 End Class
