@@ -96,9 +96,40 @@ Namespace VB6
         End Sub
     End Class
 
+    ''' <summary>The members every typed array has: its elements as T by Index.</summary>
+    Public MustInherit Class ControlArray(Of T As Control)
+        Inherits BaseControlArray
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal Container As IContainer)
+            MyBase.New(Container)
+        End Sub
+
+        Default Public ReadOnly Property Item(ByVal Index As Short) As T
+            Get
+                Return CType(BaseGetItem(Index), T)
+            End Get
+        End Property
+
+        Public Function GetIndex(ByVal o As T) As Short
+            Return BaseGetIndex(o)
+        End Function
+
+        Public Sub SetIndex(ByVal o As T, ByVal Index As Short)
+            BaseSetIndex(o, Index)
+        End Sub
+
+        Protected Overrides Function GetControlInstanceType() As System.Type
+            Return GetType(T)
+        End Function
+    End Class
+
     ''' <summary>An array of option buttons.</summary>
     Public Class RadioButtonArray
-        Inherits BaseControlArray
+        Inherits ControlArray(Of RadioButton)
 
         Public Event CheckedChanged As EventHandler
         Public Event Enter As EventHandler
@@ -112,24 +143,6 @@ Namespace VB6
             MyBase.New(Container)
         End Sub
 
-        Default Public ReadOnly Property Item(ByVal Index As Short) As RadioButton
-            Get
-                Return CType(BaseGetItem(Index), RadioButton)
-            End Get
-        End Property
-
-        Public Function GetIndex(ByVal o As RadioButton) As Short
-            Return BaseGetIndex(o)
-        End Function
-
-        Public Sub SetIndex(ByVal o As RadioButton, ByVal Index As Short)
-            BaseSetIndex(o, Index)
-        End Sub
-
-        Protected Overrides Function GetControlInstanceType() As System.Type
-            Return GetType(RadioButton)
-        End Function
-
         Protected Overrides Sub HookUpControlEvents(ByVal o As Object)
             Dim ctl As RadioButton = CType(o, RadioButton)
             AddHandler ctl.CheckedChanged, Sub(sender, e) RaiseEvent CheckedChanged(sender, e)
@@ -140,7 +153,7 @@ Namespace VB6
 
     ''' <summary>An array of check boxes.</summary>
     Public Class CheckBoxArray
-        Inherits BaseControlArray
+        Inherits ControlArray(Of CheckBox)
 
         Public Event CheckStateChanged As EventHandler
 
@@ -151,24 +164,6 @@ Namespace VB6
         Public Sub New(ByVal Container As IContainer)
             MyBase.New(Container)
         End Sub
-
-        Default Public ReadOnly Property Item(ByVal Index As Short) As CheckBox
-            Get
-                Return CType(BaseGetItem(Index), CheckBox)
-            End Get
-        End Property
-
-        Public Function GetIndex(ByVal o As CheckBox) As Short
-            Return BaseGetIndex(o)
-        End Function
-
-        Public Sub SetIndex(ByVal o As CheckBox, ByVal Index As Short)
-            BaseSetIndex(o, Index)
-        End Sub
-
-        Protected Overrides Function GetControlInstanceType() As System.Type
-            Return GetType(CheckBox)
-        End Function
 
         Protected Overrides Sub HookUpControlEvents(ByVal o As Object)
             Dim ctl As CheckBox = CType(o, CheckBox)
@@ -181,7 +176,7 @@ Namespace VB6
     ''' that sets Cancel keeps the focus in that box.
     ''' </summary>
     Public Class TextBoxArray
-        Inherits BaseControlArray
+        Inherits ControlArray(Of TextBox)
 
         Public Event Enter As EventHandler
         Public Event Validating As CancelEventHandler
@@ -194,24 +189,6 @@ Namespace VB6
             MyBase.New(Container)
         End Sub
 
-        Default Public ReadOnly Property Item(ByVal Index As Short) As TextBox
-            Get
-                Return CType(BaseGetItem(Index), TextBox)
-            End Get
-        End Property
-
-        Public Function GetIndex(ByVal o As TextBox) As Short
-            Return BaseGetIndex(o)
-        End Function
-
-        Public Sub SetIndex(ByVal o As TextBox, ByVal Index As Short)
-            BaseSetIndex(o, Index)
-        End Sub
-
-        Protected Overrides Function GetControlInstanceType() As System.Type
-            Return GetType(TextBox)
-        End Function
-
         Protected Overrides Sub HookUpControlEvents(ByVal o As Object)
             Dim ctl As TextBox = CType(o, TextBox)
             AddHandler ctl.Enter, Sub(sender, e) RaiseEvent Enter(sender, e)
@@ -221,7 +198,7 @@ Namespace VB6
 
     ''' <summary>An array of labels.</summary>
     Public Class LabelArray
-        Inherits BaseControlArray
+        Inherits ControlArray(Of Label)
 
         Public Sub New()
             MyBase.New()
@@ -230,24 +207,6 @@ Namespace VB6
         Public Sub New(ByVal Container As IContainer)
             MyBase.New(Container)
         End Sub
-
-        Default Public ReadOnly Property Item(ByVal Index As Short) As Label
-            Get
-                Return CType(BaseGetItem(Index), Label)
-            End Get
-        End Property
-
-        Public Function GetIndex(ByVal o As Label) As Short
-            Return BaseGetIndex(o)
-        End Function
-
-        Public Sub SetIndex(ByVal o As Label, ByVal Index As Short)
-            BaseSetIndex(o, Index)
-        End Sub
-
-        Protected Overrides Function GetControlInstanceType() As System.Type
-            Return GetType(Label)
-        End Function
     End Class
 
 End Namespace
