@@ -1,65 +1,6 @@
 ''' <summary>The report criteria on the main window: the List buttons, the ID boxes, the report range and the basic and advanced business hours.</summary>
 Public Class CriteriaJobsTests
 
-    ''' <summary>Starts as Sub Main does on a fresh database (plus strMoreSql): the main window with the Default profile.</summary>
-    Private Shared Function StartMain(Optional ByVal strMoreSql As String = "") As FMain
-        DatabaseTests.FreshDatabase(strMoreSql)
-        Dim oForm As New FMain
-        oForm.Initialise(0)
-        oForm.Show()
-        Return oForm
-    End Function
-
-    ''' <summary>
-    ''' Does each action, in order, to the next modal window on top (a dialog or a message box), as a
-    ''' user would, and adds its caption and texts to oSeen. A window is not acted on twice in a row.
-    ''' </summary>
-    Private Shared Sub OnDialogs(ByVal oSeen As List(Of String), ParamArray aActions() As Action(Of Form))
-        Dim oQueue As New Queue(Of Action(Of Form))(aActions)
-        Dim oFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim oLast As Form = Nothing
-        Dim oTimer As New Timer With {.Interval = 10}
-        AddHandler oTimer.Tick, Sub()
-                                    Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x IsNot oLast)
-                                    If f Is Nothing Then Return
-                                    oLast = f
-                                    oSeen.Add(f.Text & "|" & String.Join("|", f.GetType().GetFields(oFlags).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(f))))
-                                    Dim oAction As Action(Of Form) = oQueue.Dequeue()
-                                    If oQueue.Count = 0 Then oTimer.Stop()
-                                    ' Run after the tick returns, so the timer ticks on while the action's own message boxes are open.
-                                    f.BeginInvoke(oAction, f)
-                                End Sub
-        oTimer.Start()
-    End Sub
-
-    ''' <summary>
-    ''' Runs a test on a thread of its own, whose windows no answering timer left by another test
-    ''' reaches, and passes on its failure.
-    ''' </summary>
-    Private Shared Sub OnOwnThread(ByVal oTest As Action)
-        Dim oFailure As Runtime.ExceptionServices.ExceptionDispatchInfo = Nothing
-        Dim oThread As New Threading.Thread(Sub()
-                                                Try
-                                                    oTest()
-                                                Catch ex As Exception
-                                                    oFailure = Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex)
-                                                End Try
-                                            End Sub)
-        oThread.SetApartmentState(Threading.ApartmentState.STA)
-        oThread.Start()
-        oThread.Join()
-        If oFailure IsNot Nothing Then oFailure.Throw()
-    End Sub
-
-    ''' <summary>Answers a message box with OK or No.</summary>
-    Private Shared ReadOnly AnswerOK As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
-    Private Shared ReadOnly AnswerNo As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.No
-
-    ''' <summary>Presses a List button as the mouse does: the button's check box goes down and springs back.</summary>
-    Private Shared Sub Press(ByVal oButton As ColCommandButton)
-        oButton.chkButton.CheckState = CheckState.Checked
-    End Sub
-
     ''' <summary>One line per day, Sunday to Saturday, of the advanced hours dialog: "ticked,start,hours,end time (day" (the day name may end in ".").</summary>
     Private Shared Function Days(ByVal oForm As FBusinessHours) As String()
         Return Enumerable.Range(1, 7).Select(Function(i) oForm.chkDay(i).Checked & "," & oForm.txtTimeFrom(i).Text & "," & oForm.txtHours(i).Text & "," & Left(oForm.lblEndTime(i).Text, 10)).ToArray()
@@ -72,15 +13,13 @@ Public Class CriteriaJobsTests
     ''' <summary>The e-Tag List opens every tag ticked; OK with all 11 asks first (No keeps the dialog), then the ticked tags fill the box; Cancel changes nothing.</summary>
     <Fact>
     Public Sub ListButtonsFillTheIdBoxesWithTheTickedRows()
-        OnOwnThread(Sub()
-            Dim oSeen As New List(Of String)
-            Dim strSql As String = "INSERT INTO Invoices VALUES (1, 'A1', 'INV1', date('now'), date('now'), 'inv1.txt');"
-            Dim aTicked() As Boolean = {}
-            For i As Integer = 1 To 11
-                strSql &= String.Format("INSERT INTO eTagDetails VALUES ({0}, 'A1', 'T{0:00}', 'L{0}', 'NSW', '');", i)
-            Next
-            Using oForm As FMain = StartMain(strSql)
-                OnDialogs(oSeen, Sub(f) CType(f, ManageAccounts).cmdUpdate.PerformClick(), AnswerNo,
+        Dim strSql As String = "INSERT INTO Invoices VALUES (1, 'A1', 'INV1', date('now'), date('now'), 'inv1.txt');"
+        Dim aTicked() As Boolean = {}
+        For i As Integer = 1 To 11
+            strSql &= String.Format("INSERT INTO eTagDetails VALUES ({0}, 'A1', 'T{0:00}', 'L{0}', 'NSW', '');", i)
+        Next
+        Using oForm As FMain = StartMain(strSql)
+            DialogAnswers.Answer(Sub(f) CType(f, ManageAccounts).cmdUpdate.PerformClick(), DialogResult.No,
                           Sub(f)
                               Dim oList As ManageAccounts = f
                               aTicked = oList.grdViewAccounts.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CBool(r.Cells(0).Value)).ToArray()
@@ -89,17 +28,16 @@ Public Class CriteriaJobsTests
                               oList.grdViewAccounts.Rows(0).Cells(0).Value = True
                               oList.cmdUpdate.PerformClick()
                           End Sub)
-                Press(oForm._cmdLookupIDs_3)
-                Assert.Equal(Enumerable.Repeat(True, 11), aTicked)
-                Assert.Equal({"T01", "T03"}, oForm.txtTags.Text.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries))
-                Assert.StartsWith("All Known e-Tag Serial Numbers|To minimise the report generation time, it is recommended that a maximum of 10 attributes be selected." & vbNewLine & vbNewLine & "Would you like to continue with the 11 selected attributes?", oSeen(1))
+            Press(oForm._cmdLookupIDs_3)
+            Assert.Equal(Enumerable.Repeat(True, 11), aTicked)
+            Assert.Equal({"T01", "T03"}, oForm.txtTags.Text.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries))
+            Assert.StartsWith("All Known e-Tag Serial Numbers|To minimise the report generation time, it is recommended that a maximum of 10 attributes be selected." & vbNewLine & vbNewLine & "Would you like to continue with the 11 selected attributes?", DialogAnswers.Seen(1))
 
-                OnDialogs(oSeen, Sub(f) CType(f, ManageAccounts).cmdCancel.PerformClick())
-                Press(oForm._cmdLookupIDs_2)
-                Assert.Equal("(ALL)", oForm.txtLPNs.Text)
-                Assert.StartsWith("All Known Licence Plate Numbers|", oSeen(3))
-            End Using
-                    End Sub)
+            DialogAnswers.Answer(Sub(f) CType(f, ManageAccounts).cmdCancel.PerformClick())
+            Press(oForm._cmdLookupIDs_2)
+            Assert.Equal("(ALL)", oForm.txtLPNs.Text)
+            Assert.StartsWith("All Known Licence Plate Numbers|", DialogAnswers.Seen(0))
+        End Using
     End Sub
 
     ''' <summary>Entering an ID box clears "(ALL)"; leaving it drops blanks and repeats and sorts the rest, or puts "(ALL)" back.</summary>
@@ -168,14 +106,12 @@ Public Class CriteriaJobsTests
     ''' </summary>
     <Fact>
     Public Sub AdvancedHoursReachTheMainWindowOnOKOnly()
-        OnOwnThread(Sub()
-            Dim oSeen As New List(Of String)
-            Dim aFirst() As String = {}, aSecond() As String = {}, aThird() As String = {}
-            Dim strDates As String = ""
-            Using oForm As FMain = StartMain()
-                oForm._optRptType_2.Checked = True
-                oForm._optBusHours_1.Checked = True
-                OnDialogs(oSeen, Sub(f)
+        Dim aFirst() As String = {}, aSecond() As String = {}, aThird() As String = {}
+        Dim strDates As String = ""
+        Using oForm As FMain = StartMain()
+            oForm._optRptType_2.Checked = True
+            oForm._optBusHours_1.Checked = True
+            DialogAnswers.Answer(Sub(f)
                                      Dim oHours As FBusinessHours = f
                                      aFirst = Days(oHours)
                                      oHours._chkDay_1.CheckState = CheckState.Checked
@@ -190,45 +126,40 @@ Public Class CriteriaJobsTests
                                      oHours.ActiveControl = oHours.cmdOK
                                      oHours.cmdOK.PerformClick()
                                  End Sub)
-                oForm.cmdSetAdvBusHours.PerformClick()
-                OnDialogs(oSeen, Sub(f)
+            oForm.cmdSetAdvBusHours.PerformClick()
+            DialogAnswers.Answer(Sub(f)
                                      Dim oHours As FBusinessHours = f
                                      aSecond = Days(oHours)
                                      strDates = oHours.txtNonBusHours.Text
                                      oHours._chkDay_2.CheckState = CheckState.Unchecked
                                      oHours.cmdCancel.PerformClick()
                                  End Sub)
-                oForm.cmdSetAdvBusHours.PerformClick()
-                OnDialogs(oSeen, Sub(f)
-                                 aThird = Days(f)
-                                 CType(f, FBusinessHours).cmdCancel.PerformClick()
-                             End Sub)
-                oForm.cmdSetAdvBusHours.PerformClick()
-            End Using
-            Assert.Equal(DefaultDays, aFirst)
-            Assert.Equal({"True,22:00,8.0,06:00 (Mon"}.Concat(DefaultDays.Skip(1)), aSecond)
-            Assert.Equal("25/12/2024" & vbCrLf & "02/01/2025", strDates)
-            Assert.Equal(aSecond, aThird)
-                    End Sub)
+            oForm.cmdSetAdvBusHours.PerformClick()
+            DialogAnswers.Answer(Sub(f)
+                                     aThird = Days(f)
+                                     CType(f, FBusinessHours).cmdCancel.PerformClick()
+                                 End Sub)
+            oForm.cmdSetAdvBusHours.PerformClick()
+        End Using
+        Assert.Equal(DefaultDays, aFirst)
+        Assert.Equal({"True,22:00,8.0,06:00 (Mon"}.Concat(DefaultDays.Skip(1)), aSecond)
+        Assert.Equal("25/12/2024" & vbCrLf & "02/01/2025", strDates)
+        Assert.Equal(aSecond, aThird)
     End Sub
 
     ''' <summary>A List button with nothing to list says why: invoices without Fleet IDs, or no invoice at all (the offer to import one declined).</summary>
     <Fact>
     Public Sub ListButtonsWithoutDataSayWhy()
-        OnOwnThread(Sub()
-            Dim oSeen As New List(Of String)
-            Using oForm As FMain = StartMain("INSERT INTO Invoices VALUES (1, 'A1', 'INV1', date('now'), date('now'), 'inv1.txt');")
-                OnDialogs(oSeen, AnswerOK)
-                Press(oForm._cmdLookupIDs_1)
-                g_oDB.RemoveInvoiceDetails(1)
-                OnDialogs(oSeen, AnswerNo)
-                Press(oForm._cmdLookupIDs_0)
-                Assert.Equal("(ALL)", oForm.txtAcctID.Text)
-            End Using
-            Assert.Equal({"All Known Fleet IDs|No data available.  Although an invoice has been imported, it does not contain any Fleet IDs.",
-                          "All Known Accounts|No data available.  Please ensure that at least one invoice has been imported before attempting to create a report." & vbNewLine & vbNewLine & "Would you like to import an invoice now?"},
-                         oSeen.Select(Function(s) String.Join("|", s.Split("|"c).Take(2))))
-                    End Sub)
+        Using oForm As FMain = StartMain("INSERT INTO Invoices VALUES (1, 'A1', 'INV1', date('now'), date('now'), 'inv1.txt');")
+            DialogAnswers.Answer(DialogResult.OK, DialogResult.No)
+            Press(oForm._cmdLookupIDs_1)
+            g_oDB.RemoveInvoiceDetails(1)
+            Press(oForm._cmdLookupIDs_0)
+            Assert.Equal("(ALL)", oForm.txtAcctID.Text)
+        End Using
+        Assert.Equal({"All Known Fleet IDs|No data available.  Although an invoice has been imported, it does not contain any Fleet IDs.",
+                      "All Known Accounts|No data available.  Please ensure that at least one invoice has been imported before attempting to create a report." & vbNewLine & vbNewLine & "Would you like to import an invoice now?"},
+                     DialogAnswers.Seen.Select(Function(s) String.Join("|", s.Split("|"c).Take(2))))
     End Sub
 
     ''' <summary>
@@ -238,16 +169,14 @@ Public Class CriteriaJobsTests
     ''' </summary>
     <Fact>
     Public Sub AdvancedHoursRefuseWhatTheyCannotTake()
-        OnOwnThread(Sub()
-            Dim oSeen As New List(Of String)
-            Dim oTips As New List(Of String)
-            Dim aDefaults() As String = {}
-            Dim bStaysOpen As Boolean
-            Dim strHelp As String = ""
-            Using oForm As FMain = StartMain()
-                oForm._optRptType_2.Checked = True
-                oForm._optBusHours_1.Checked = True
-                OnDialogs(oSeen, Sub(f)
+        Dim oTips As New List(Of String)
+        Dim aDefaults() As String = {}
+        Dim bStaysOpen As Boolean
+        Dim strHelp As String = ""
+        Using oForm As FMain = StartMain()
+            oForm._optRptType_2.Checked = True
+            oForm._optBusHours_1.Checked = True
+            DialogAnswers.Answer(Sub(f)
                                      Dim oHours As FBusinessHours = f
                                      ' Puts the text in the box, leaves it for OK and notes the tip if the focus stays.
                                      Dim Enter = Sub(oBox As TextBox, strText As String)
@@ -275,21 +204,20 @@ Public Class CriteriaJobsTests
                                      oHours.cmdInstructions.PerformClick()
                                      strHelp = String.Join("|", Application.OpenForms.OfType(Of FRichTextBox)().Select(Function(x) x.Text))
                                      oHours.cmdCancel.PerformClick()
-                                 End Sub, AnswerOK)
-                oForm.cmdSetAdvBusHours.PerformClick()
-            End Using
-            Assert.StartsWith("Obrovo Invoice Manager - Set Advanced Business Hours|Please ensure that at least one day is selected as a business day.", oSeen(1))
-            Assert.True(bStaysOpen)
-            Assert.Equal({"Please ensure that the time is entered in 24-hour format (eg 16:30 for 4:30pm).",
-                          "Please ensure that a valid number has been entered with up to 1 decimal place.",
-                          "Please ensure that the Duration is set as a positive number greater than zero.",
-                          "Please ensure that the Duration is less than 24 hours.",
-                          "Please ensure that only valid dates are entered (issue with '31/02/2024').",
-                          "Please ensure that only valid dates are entered (issue with '1/1/1970')."}, oTips)
-            Assert.Equal(DefaultDays, aDefaults)
-            Assert.Contains("Invoice Manager - Advanced Business Hours", strHelp)
-            Assert.DoesNotContain(Application.OpenForms.OfType(Of FRichTextBox)(), Function(x) x.Visible)
-                    End Sub)
+                                 End Sub, DialogResult.OK)
+            oForm.cmdSetAdvBusHours.PerformClick()
+        End Using
+        Assert.StartsWith("Obrovo Invoice Manager - Set Advanced Business Hours|Please ensure that at least one day is selected as a business day.", DialogAnswers.Seen(1))
+        Assert.True(bStaysOpen)
+        Assert.Equal({"Please ensure that the time is entered in 24-hour format (eg 16:30 for 4:30pm).",
+                      "Please ensure that a valid number has been entered with up to 1 decimal place.",
+                      "Please ensure that the Duration is set as a positive number greater than zero.",
+                      "Please ensure that the Duration is less than 24 hours.",
+                      "Please ensure that only valid dates are entered (issue with '31/02/2024').",
+                      "Please ensure that only valid dates are entered (issue with '1/1/1970')."}, oTips)
+        Assert.Equal(DefaultDays, aDefaults)
+        Assert.Contains("Invoice Manager - Advanced Business Hours", strHelp)
+        Assert.DoesNotContain(Application.OpenForms.OfType(Of FRichTextBox)(), Function(x) x.Visible)
     End Sub
 
 End Class

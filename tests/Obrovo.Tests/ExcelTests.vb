@@ -16,7 +16,7 @@ Public Class ExcelTests
     ''' cells: sheet name, then "row,column", then text.
     ''' </summary>
     Private Shared Function MakeWorkbook(ByVal enuType As enuReportType, ByVal strGenerator As String, ByVal strAdvBusDays As String, ParamArray aMore() As Object) As Dictionary(Of String, Dictionary(Of String, String))
-        Dim strFile As String = Path.Combine(Path.GetTempPath(), "obrovo-" & Guid.NewGuid().ToString("N") & ".xls")
+        Dim strFile As String = FreshTempPath(".xls")
         DatabaseTests.FreshDatabase()
         Dim lInvID As Integer = g_oDB.AddInvoiceDetails(ACCOUNT, "INV98765", "01-Mar-2024 00:00:00", "31-Mar-2024 00:00:00", "test.txt")
         Try

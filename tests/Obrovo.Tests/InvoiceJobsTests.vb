@@ -21,7 +21,7 @@ Public Class InvoiceJobsTests
 
     ''' <summary>Writes invoice files (name, text, name, text...) with CRLF line ends into a fresh temp folder and gives their paths.</summary>
     Private Shared Function SampleFiles(ParamArray aNameText() As String) As String()
-        Dim strDir As String = Path.Combine(Path.GetTempPath(), "obrovo-" & Guid.NewGuid().ToString("N"))
+        Dim strDir As String = FreshTempPath()
         Directory.CreateDirectory(strDir)
         Dim aPaths As New List(Of String)
         For i As Integer = 0 To aNameText.Length - 1 Step 2
@@ -95,8 +95,7 @@ Public Class InvoiceJobsTests
         g_oDB.AddInvoiceDetails("A1", "INV1", "01-Jun-2010 00:00:00", "30-Jun-2010 00:00:00", "inv1.txt")
         Using oMain As New FMain
             DialogAnswers.Answer(DialogResult.Cancel)
-            ' Pressed as the mouse does
-            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oMain.cmdManageInvoices.chkButton, {EventArgs.Empty})
+            Press(oMain.cmdManageInvoices)
             Assert.Equal({"Obrovo Invoice Manager V4.0.2 - Manage  Invoices"}, DialogAnswers.Seen.Select(Function(s) s.Split("|"c)(0)))
         End Using
         Using oForm As New ManageInvoices

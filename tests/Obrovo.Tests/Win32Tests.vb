@@ -7,7 +7,7 @@ Public Class Win32Tests
     ''' <summary>FileExists sees files and folders, CreateDirectory makes nested folders from a "\" path, GetFileDate reads the last-write date.</summary>
     <Fact>
     Public Sub FileHelpersWorkOnTheFileSystem()
-        Dim strDir As String = Path.Combine(Path.GetTempPath(), "obrovo-" & Guid.NewGuid().ToString("N"))
+        Dim strDir As String = FreshTempPath()
         Dim strFile As String = Path.Combine(strDir, "a\b") & "\invoice.txt"
         Dim strDate As String = ""
         Try
