@@ -1,14 +1,14 @@
 ''' <summary>The report criteria on the main window: the List buttons, the ID boxes, the report range and the basic and advanced business hours.</summary>
 Public Class CriteriaJobsTests
 
-    ''' <summary>One line per day, Sunday to Saturday, of the advanced hours dialog: "ticked,start,hours,end time (day" (the day name may end in ".").</summary>
+    ''' <summary>One line per day, Sunday to Saturday, of the advanced hours dialog: "ticked,start,hours,end time (day" (the day name may end in "."); a greyed (read-only) row is marked "grey:".</summary>
     Private Shared Function Days(ByVal oForm As FBusinessHours) As String()
-        Return Enumerable.Range(1, 7).Select(Function(i) oForm.chkDay(i).Checked & "," & oForm.txtTimeFrom(i).Text & "," & oForm.txtHours(i).Text & "," & Left(oForm.lblEndTime(i).Text, 10)).ToArray()
+        Return Enumerable.Range(1, 7).Select(Function(i) If(oForm.txtTimeFrom(i).ReadOnly And oForm.txtHours(i).ReadOnly, "grey:", "") & oForm.chkDay(i).Checked & "," & oForm.txtTimeFrom(i).Text & "," & oForm.txtHours(i).Text & "," & Left(oForm.lblEndTime(i).Text, 10)).ToArray()
     End Function
 
     ''' <summary>The default advanced hours: Monday to Friday from 06:00 for 12 hours.</summary>
-    Private Shared ReadOnly DefaultDays() As String = {"False,06:00,12.0,", "True,06:00,12.0,18:00 (Mon", "True,06:00,12.0,18:00 (Tue", "True,06:00,12.0,18:00 (Wed",
-                                                       "True,06:00,12.0,18:00 (Thu", "True,06:00,12.0,18:00 (Fri", "False,06:00,12.0,"}
+    Private Shared ReadOnly DefaultDays() As String = {"grey:False,06:00,12.0,", "True,06:00,12.0,18:00 (Mon", "True,06:00,12.0,18:00 (Tue", "True,06:00,12.0,18:00 (Wed",
+                                                       "True,06:00,12.0,18:00 (Thu", "True,06:00,12.0,18:00 (Fri", "grey:False,06:00,12.0,"}
 
     ''' <summary>The e-Tag List opens every tag ticked; OK with all 11 asks first (No keeps the dialog), then the ticked tags fill the box; Cancel changes nothing.</summary>
     <Fact>
