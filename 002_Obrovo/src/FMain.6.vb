@@ -285,7 +285,9 @@ Error_Handler:
 		objForm = New Form
 		
 		Dim hWnd As Long
-		hWnd = objForm.CreateGraphics.GetHdc.ToInt32
+		Dim objGraphics As Graphics
+		objGraphics = objForm.CreateGraphics
+		hWnd = objGraphics.GetHdc.ToInt32
 		
 		On Error GoTo Error_Handler
 		
@@ -301,6 +303,10 @@ Error_Handler:
 Error_Handler_Exit: 
 		
 		On Error Resume Next
+		
+		' The device context goes back before the Graphics is disposed, which refuses while it is out.
+		objGraphics.ReleaseHdc()
+		objGraphics.Dispose()
 		
 		If lngErrNumber <> 0 Then
 			On Error GoTo 0

@@ -220,11 +220,12 @@ Module MGlobal
             m_frmMain = New FMain
 
             With m_frmMain
+                ' Show the screen to the user. Its Load sets the defaults first, as the form loaded
+                ' before the profile was displayed.
+                .Show()
+
                 ' Initialise the screen
                 .Initialise(enuImportMode.enuImportFile)
-
-                ' Show the screen to the user
-                .Show()
                 .Visible = True
             End With
 

@@ -92,7 +92,7 @@ INSERT INTO SystemSetting VALUES ('Version', '3.0.0');
 
 INSERT INTO BusHours VALUES (0, '1,5,06:00,18:00', '', '', '', '', '');
 
-INSERT INTO Profiles VALUES (0, 'Default Profile', 0, 0, '', '', '', '', 0, '', '', 0, 0, 0, '', '');
+INSERT INTO Profiles VALUES (0, 'Default Profile', 0, 0, '(ALL)', '(ALL)', '(ALL)', '(ALL)', 0, '', '', 0, 0, 0, '', '');
 
 -- GATe layout 1.0.
 INSERT INTO FileFormat VALUES ('MIHHEADER', 1.0, 'FileVer', 1);

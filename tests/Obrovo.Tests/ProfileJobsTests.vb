@@ -34,28 +34,42 @@ Public Class ProfileJobsTests
         Next
     End Sub
 
-    ''' <summary>Main compacts, opens and checks the database, shows the Default profile, and runs until Exit is confirmed.</summary>
+    ''' <summary>
+    ''' Main compacts, opens and checks the database, shows the Default profile with the business days Set Default stored, and runs until
+    ''' Exit is confirmed. The program started on its own stays up while collections finalize what its start left behind.
+    ''' </summary>
     <Fact>
     Public Sub MainShowsTheDefaultProfileUntilExit()
         Dim strShown As String = Nothing
+        Using frmFirst As FMain = StartMain()
+            frmFirst.cboDayFrom.SelectedIndex = 6
+            frmFirst.cboDayTo.SelectedIndex = 2
+            Press(frmFirst.cmdSetDfltBusHours)
+        End Using
         ' Windows left by earlier tests would count as a running instance
         For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
             frm.Dispose()
         Next
         Application.DoEvents()
-        DatabaseTests.FreshDatabase(bOpen:=False)
+        Dim oStart As New Diagnostics.ProcessStartInfo("mono", "Obrovo.exe") With {.UseShellExecute = False, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}
+        oStart.EnvironmentVariables("MONO_GC_DEBUG") = "collect-before-allocs=2000"
+        Using oProgram As Diagnostics.Process = Diagnostics.Process.Start(oStart)
+            Assert.False(oProgram.WaitForExit(5000))
+            oProgram.Kill()
+            oProgram.WaitForExit()
+        End Using
         Dim oCloser As New Timer With {.Interval = 200}
         AddHandler oCloser.Tick, Sub()
                                      Dim frm As FMain = Application.OpenForms.OfType(Of FMain)().FirstOrDefault(Function(f) f.Visible)
                                      If frm Is Nothing OrElse strShown IsNot Nothing Then Return
-                                     strShown = frm.lblProfileDesc.Text & "|" & frm.txtAcctID.Text & "|" & frm.cmdSaveProfile.Enabled
+                                     strShown = frm.lblProfileDesc.Text & "|" & frm.txtAcctID.Text & "|" & frm.cmdSaveProfile.Enabled & "|" & frm.cboDayFrom.SelectedIndex & "," & frm.cboDayTo.SelectedIndex
                                      Press(frm.cmdClose)
                                  End Sub
         oCloser.Start()
         DialogAnswers.Answer(DialogResult.Yes)
         MGlobal.Main()
         oCloser.Stop()
-        Assert.Equal("Default Profile|(ALL)|True", strShown)
+        Assert.Equal("Default Profile|(ALL)|True|6,2", strShown)
         Assert.Equal(1, DialogAnswers.Seen.Count)
         Assert.Contains("Are you sure?", DialogAnswers.Seen(0))
         Assert.Empty(Application.OpenForms.OfType(Of FMain)())

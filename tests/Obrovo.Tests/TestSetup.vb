@@ -58,8 +58,8 @@ Friend Module MainWindow
     Friend Function StartMain(Optional ByVal strMoreSql As String = "") As FMain
         DatabaseTests.FreshDatabase(strMoreSql).UpgradeDatabase()
         Dim oForm As New FMain
-        oForm.Initialise(0)
         oForm.Show()
+        oForm.Initialise(0)
         Return oForm
     End Function
 
