@@ -385,6 +385,8 @@ ErrLabel:
             If YesNoBox("Would you like to save your changes to the current profile or create a new profile?" & vbNewLine & vbNewLine & "Click Yes to overwrite the current profile." & vbNewLine & "Click No to create a new profile.", Me.Text, True) Then
                 'Overwrite profile
                 oProf.strProfileDesc = lblProfileDesc.Text
+                ' The profile keeps its own business-hours row.
+                oProf.lBusHoursID = g_oDB.ReadProfile(oProf.lProfileID).Fields("BusHoursID").Value
 
                 ' The profile's business hours are updated by profile ID before the profile row
                 ' itself.

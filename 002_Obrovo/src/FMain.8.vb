@@ -266,7 +266,7 @@ ErrorHandler:
 
         While Not oRS.EOF
             For intCol = 1 To oRS.Fields.Count - 1
-                Data(lRow, intCol - 1) = Trim(oRS(intCol).Value)
+                Data(lRow, intCol - 1) = Trim(oRS(intCol).Value & "")
             Next intCol
             oRS.MoveNext()
             lRow = lRow + 1

@@ -769,7 +769,8 @@ HandleError:
         Dim strItem As String
         Dim strReturn As String
 
-        ' First remove any carriage returns or line feeds
+        ' First remove any carriage returns or line feeds. A line feed alone ends a row too.
+        strData = Replace(Replace(strData, vbCrLf, vbLf), vbLf, vbCrLf)
         strData = Replace(strData, vbCrLf & vbCrLf, vbCrLf)
         Dim strData_a As Object = Split(strData, vbCrLf)
 

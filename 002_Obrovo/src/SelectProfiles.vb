@@ -42,8 +42,8 @@ Public Class SelectProfiles
         m_oSourceRecordset = oRS
         MyTable.Clear()
         MyAdapter.Fill(MyTable, m_oSourceRecordset)
-        ' Add a new column.
-        MyTable.Columns.Add("chkbx", GetType(Boolean))
+        ' Add a new column. Rows that a later refill adds start unticked.
+        MyTable.Columns.Add("chkbx", GetType(Boolean)).DefaultValue = False
         Dim ProfileRow As DataRow
         ' Only the first row whose trimmed description equals strSelectedItems is ticked. The loop
         ' stops there.

@@ -40,7 +40,7 @@ Public Class CriteriaJobsTests
         End Using
     End Sub
 
-    ''' <summary>Entering an ID box clears "(ALL)"; leaving it drops blanks and repeats and sorts the rest, or puts "(ALL)" back.</summary>
+    ''' <summary>Entering an ID box clears "(ALL)"; leaving it drops blanks and repeats and sorts the rest, lines ended in CRLF or LF alike, or puts "(ALL)" back.</summary>
     <Fact>
     Public Sub IdBoxesClearAllOnEnterAndTidyOnLeave()
         Using oForm As FMain = StartMain()
@@ -50,8 +50,12 @@ Public Class CriteriaJobsTests
             oForm.ActiveControl = oForm.txtFleetIDs
             Assert.Equal("A1" & vbCrLf & "B2", oForm.txtAcctID.Text)
             Assert.Equal("", oForm.txtFleetIDs.Text)
+            ' Return in a box under Mono types a line feed alone
+            oForm.txtFleetIDs.Text = "FLEET9" & vbLf & vbLf & "FLEET1 " & vbLf & "FLEET9" & vbLf & "FLEET2"
             oForm.ActiveControl = oForm.txtLPNs
-            Assert.Equal("(ALL)", oForm.txtFleetIDs.Text)
+            Assert.Equal("FLEET1" & vbCrLf & "FLEET2" & vbCrLf & "FLEET9", oForm.txtFleetIDs.Text)
+            oForm.ActiveControl = oForm.txtTags
+            Assert.Equal("(ALL)", oForm.txtLPNs.Text)
         End Using
     End Sub
 

@@ -10,7 +10,8 @@ Public Class ExcelTests
     ''' <summary>
     ''' Loads into a fresh database one invoice of account 98765 with three trips in March 2024: eTag TAG9 (fleet F1) on
     ''' Tue 5/3 08:30 ($4.40, GST $0.40) and Sat 9/3 20:00 ($6.60, GST $0.60, fee $0.55, GST $0.05),
-    ''' eTag TAG8 (fleet F2) on Wed 6/3 12:00 ($2.20, GST $0.20). Then runs the report query as
+    ''' eTag TAG8 (fleet F2) on Wed 6/3 12:00 ($2.20, GST $0.20), and a fee of TAG8 on Thu 7/3 09:00 ($1.10, GST $0.10)
+    ''' that has no end date. Then runs the report query as
     ''' cmdCreateReport_Click does and the FMain generator strGenerator with the arguments
     ''' GenerateExcelReport gives it plus aMore, saving and closing. Returns the saved workbook's
     ''' cells: sheet name, then "row,column", then text.
@@ -25,6 +26,7 @@ Public Class ExcelTests
             g_oDB.AddCostDetails(lInvID, lTag9, "05-Mar-2024 08:30:00", 4.4, 0.4, 0, 0, True, "G1", "G2", "05-Mar-2024 08:45:00", "M2")
             g_oDB.AddCostDetails(lInvID, lTag9, "09-Mar-2024 20:00:00", 6.6, 0.6, 0.55, 0.05, True, "G3", "G4", "09-Mar-2024 20:20:00", "M2")
             g_oDB.AddCostDetails(lInvID, lTag8, "06-Mar-2024 12:00:00", 2.2, 0.2, 0, 0, True, "G1", "G4", "06-Mar-2024 12:30:00", "M5")
+            g_oDB.AddCostDetails(lInvID, lTag8, "07-Mar-2024 09:00:00", 0, 0, 1.1, 0.1, False)
             Using oForm As New FMain, oWait As New FWait
                 oForm.txtDateFrom.Text = "01/03/2024"
                 oForm.txtDateTo.Text = "31/03/2024"
@@ -71,9 +73,9 @@ Public Class ExcelTests
         Dim oCells = oBook("Summary 31-03-2024")
         Assert.Equal("Date range of Report: From 01/03/2024 to 31/03/2024", oCells("4,1"))
         Assert.Equal({ACCOUNT, "TAG9", "ABC123", "NSW", "F1", "2", "11", "0.55", "11.55", "1.05"}, Row(oCells, 8, 10))
-        Assert.Equal({ACCOUNT, "TAG8", "XYZ789", "VIC", "F2", "1", "2.2", "0", "2.2", "0.2"}, Row(oCells, 9, 10))
+        Assert.Equal({ACCOUNT, "TAG8", "XYZ789", "VIC", "F2", "1", "2.2", "1.1", "3.3", "0.3"}, Row(oCells, 9, 10))
         Assert.Equal("Total", oCells("10,1"))
-        Assert.Equal({3, 13.2, 0.55, 13.75, 1.25}, Enumerable.Range(6, 5).Select(Function(c) Num(oCells, "10," & c)))
+        Assert.Equal({3, 13.2, 1.65, 14.85, 1.35}, Enumerable.Range(6, 5).Select(Function(c) Num(oCells, "10," & c)))
         Assert.Equal(10, LastRow(oCells))
     End Sub
 
@@ -89,7 +91,7 @@ Public Class ExcelTests
         Assert.Equal({"1", "4.4", "0", "0.4"}, Row(oDays, 8, 15).Skip(11))
         Assert.Equal({"1", "6.6", "0.55", "0.65"}, Row(oDays, 8, 31).Skip(27))
         Assert.Equal({"1", "2.2"}, Row(oDays, 9, 17).Skip(15))
-        Assert.Equal({3, 13.2, 0.55, 13.75, 1.25}, Enumerable.Range(36, 5).Select(Function(c) Num(oDays, "10," & c)))
+        Assert.Equal({3, 13.2, 1.65, 14.85, 1.35}, Enumerable.Range(36, 5).Select(Function(c) Num(oDays, "10," & c)))
         Assert.Equal(10, LastRow(oDays))
 
         Assert.Equal("Account Number(s) of Report: " & ACCOUNT, oBook("Report Summary")("5,1"))
@@ -98,8 +100,10 @@ Public Class ExcelTests
         Assert.Equal({ACCOUNT, "TAG9", "ABC123", "NSW", "F1", "1", "M2", "G1", "G2"}, Row(oTrips, 9, 9))
         Assert.Equal("TAG9", oTrips("10,2"))
         Assert.Equal("TAG8", oTrips("11,2"))
-        Assert.Equal({3, 13.2, 0.55, 1.25}, {6, 14, 15, 16}.Select(Function(c) Num(oTrips, "12," & c)))
-        Assert.Equal(12, LastRow(oTrips))
+        ' The fee has no end date
+        Assert.Equal({"TAG8", "0", "2024/03/07", "", "1.1"}, {2, 6, 10, 12, 15}.Select(Function(c) Row(oTrips, 12, 15)(c - 1)))
+        Assert.Equal({3, 13.2, 1.65, 1.35}, {6, 14, 15, 16}.Select(Function(c) Num(oTrips, "13," & c)))
+        Assert.Equal(13, LastRow(oTrips))
     End Sub
 
     ''' <summary>
@@ -115,10 +119,10 @@ Public Class ExcelTests
         Assert.EndsWith(", 6:00am - 4:00pm", oHours("6,1"))
         Assert.Equal({ACCOUNT, "TAG9", "ABC123", "NSW", "F1", "1", "4.4", "0", "0.4", "1", "6.6", "0.55", "0.65", "2", "11", "0.55", "11.55", "1.05"}, Row(oHours, 9, 18))
         Assert.Equal("TAG8", oHours("10,2"))
-        Assert.Equal({2, 6.6, 1, 3, 13.75}, {6, 7, 10, 14, 17}.Select(Function(c) Num(oHours, "11," & c)))
+        Assert.Equal({2, 6.6, 1, 3, 14.85}, {6, 7, 10, 14, 17}.Select(Function(c) Num(oHours, "11," & c)))
         Assert.Equal(11, LastRow(oHours))
-        Assert.Equal({"TAG9", "TAG8"}, {10, 11}.Select(Function(r) oBook("Detailed Business Trips")(r & ",2")))
-        Assert.Equal(2, Num(oBook("Detailed Business Trips"), "12,6"))
+        Assert.Equal({"TAG9", "TAG8", "TAG8"}, {10, 11, 12}.Select(Function(r) oBook("Detailed Business Trips")(r & ",2")))
+        Assert.Equal({2, 1.1}, {6, 15}.Select(Function(c) Num(oBook("Detailed Business Trips"), "13," & c)))
         Assert.Equal({"TAG9", "2024/03/09", "20:00"}, {2, 10, 11}.Select(Function(c) oBook("Detailed Non-Business Trips")("10," & c)))
         Assert.Equal({1, 6.6, 0.55}, {6, 14, 15}.Select(Function(c) Num(oBook("Detailed Non-Business Trips"), "11," & c)))
 

@@ -75,7 +75,7 @@ Public Class ProfileJobsTests
         Assert.Empty(Application.OpenForms.OfType(Of FMain)())
     End Sub
 
-    ''' <summary>Save Profile on the Default profile adds a profile under the name typed; saved again, Yes overwrites that profile.</summary>
+    ''' <summary>Save Profile on the Default profile adds a profile under the name typed; saved again, Yes overwrites that profile and its own business hours, twice over.</summary>
     <Fact>
     Public Sub SaveProfileAddsANamedProfileThenOverwritesIt()
         Dim frm As FMain = StartMain()
@@ -84,16 +84,20 @@ Public Class ProfileJobsTests
         Press(frm.cmdSaveProfile)
         Assert.Equal("Fleet", frm.lblProfileDesc.Text)
         frm.txtAcctID.Text = "A3"
+        frm.txtTimeTo.Text = "17:00"
         Press(frm.cmdSaveProfile)
         Assert.Contains("Click Yes to overwrite the current profile.", DialogAnswers.Seen.Last())
+        frm.txtTimeTo.Text = "16:00"
+        Press(frm.cmdSaveProfile)
         Dim oProfile As New CProfile
         oProfile.ReadProfile(1)
-        Assert.Equal("Fleet|A3", oProfile.strProfileDesc & "|" & oProfile.strAcctIDs)
+        Assert.Equal("Fleet|A3|1", oProfile.strProfileDesc & "|" & oProfile.strAcctIDs & "|" & oProfile.lBusHoursID)
+        Assert.Equal({"1,5,06:00,16:00", "1,5,06:00,18:00"}, {1, 0}.Select(Function(i) g_oDB.GetBusinessHours(i, CDatabase.enuBusHoursType.ebhStdBusHours)))
         Assert.True(g_oDB.ReadProfile(2).EOF)
         frm.Close()
     End Sub
 
-    ''' <summary>Select Profile renames a profile, loads it into the main window, and deletes it after Yes.</summary>
+    ''' <summary>Select Profile renames a profile, then asks for a tick until one is made, loads it into the main window, and deletes it after Yes.</summary>
     <Fact>
     Public Sub SelectProfileRenamesLoadsAndDeletes()
         Dim lRows As Integer
@@ -105,10 +109,12 @@ Public Class ProfileJobsTests
                 New Action(Of Form)(Sub(f)
                                         Tick(f, "Fleet")
                                         CType(f, SelectProfiles).cmdRename.PerformClick()
+                                        CType(f, SelectProfiles).cmdUpdate.PerformClick()
                                         Tick(f, "Trucks")
                                         CType(f, SelectProfiles).cmdUpdate.PerformClick()
                                     End Sub),
                 ProfileName("Trucks"),
+                DialogResult.OK,
                 New Action(Of Form)(Sub(f)
                                         Tick(f, "Trucks")
                                         CType(f, SelectProfiles).cmdDelete.PerformClick()
@@ -117,6 +123,7 @@ Public Class ProfileJobsTests
                                     End Sub),
                 DialogResult.Yes)
         Press(frm.cmdLoadProfile)
+        Assert.Contains("Please select an item.", DialogAnswers.Seen(2))
         Assert.Equal("Trucks|A1" & vbCrLf & "A2|01/06/2010|07:00", frm.lblProfileDesc.Text & "|" & frm.txtAcctID.Text & "|" & frm.txtDateFrom.Text & "|" & frm.txtTimeFrom.Text)
         Press(frm.cmdLoadProfile)
         Assert.Contains("You have selected to delete 1 profile.", DialogAnswers.Seen.Last())
