@@ -402,6 +402,7 @@ ErrLabel:
         With frmProfileName
             .Initialise("")
             VB6.ShowForm(frmProfileName, VB6.FormShowConstants.Modal, Me)
+            .Dispose()
             ' Cancelling returns before anything is written.
             If CBool(.Cancelled) Then GoTo ExitProc
 

@@ -75,13 +75,28 @@ Public Class ProfileJobsTests
         Assert.Empty(Application.OpenForms.OfType(Of FMain)())
     End Sub
 
-    ''' <summary>Save Profile on the Default profile adds a profile under the name typed; saved again, Yes overwrites that profile and its own business hours, twice over.</summary>
+    ''' <summary>
+    ''' Save Profile on the Default profile writes nothing when the name is cancelled, then adds a profile under the name typed; saved
+    ''' again, Yes overwrites that profile and its own business hours, twice over. Each name window is disposed once it is done with.
+    ''' </summary>
     <Fact>
     Public Sub SaveProfileAddsANamedProfileThenOverwritesIt()
+        Dim aNameWindows As New List(Of Form)
         Dim frm As FMain = StartMain()
-        DialogAnswers.Answer(ProfileName("Fleet"), DialogResult.Yes)
+        DialogAnswers.Answer(New Action(Of Form)(Sub(f)
+                                                     aNameWindows.Add(f)
+                                                     CType(f, FProfileName).cmdCancel.PerformClick()
+                                                 End Sub),
+                             New Action(Of Form)(Sub(f)
+                                                     aNameWindows.Add(f)
+                                                     ProfileName("Fleet")(f)
+                                                 End Sub),
+                             DialogResult.Yes)
         frm.txtAcctID.Text = "A1" & vbCrLf & "A2"
         Press(frm.cmdSaveProfile)
+        Assert.True(g_oDB.ReadProfile(1).EOF)
+        Press(frm.cmdSaveProfile)
+        Assert.True(aNameWindows.Count = 2 AndAlso aNameWindows.All(Function(f) f.IsDisposed))
         Assert.Equal("Fleet", frm.lblProfileDesc.Text)
         frm.txtAcctID.Text = "A3"
         frm.txtTimeTo.Text = "17:00"
