@@ -92,7 +92,7 @@ Partial Friend Class CDatabase
                             "  WHERE C.eTagID = E.eTagID " & _
                             "  AND I.InvID = C.InvID " & _
                             "  AND (WeekDay(C.StartDate) NOT IN (" & strBHDayList & ") OR (Format(C.StartDate, ""hh:nn"")<" & InQuotes(strBHTimeFrom) & " OR Format(C.StartDate, ""hh:nn"")>" & InQuotes(strBHTimeTo) & "))   " & strWhereClause & " " & _
-                            "  ]. AS TEMP ORDER BY IsBH DESC, " & strSortBy & ", StartDate, StartTime"
+                            "  ]. AS TEMP ORDER BY IsBH DESC, " & strSortBy & ", Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2), StartTime"
 
             Case MGlobal.enuReportType.enuBusHoursAdv
                 '//ADV BUSINESS HOURS
@@ -158,7 +158,7 @@ Partial Friend Class CDatabase
                         lDurationHrs = CDbl(arrBusDayFROMECD(2))
                         sStartDateTime = CDate(VB6.Format(Now, "dd mmm yyyy ") & arrBusDayFROMECD(1))
                         sEndDateTime = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lDurationHrs * 60, sStartDateTime)
-                        sEndTime = CDate(VB6.Format(Now, "dd mm yyyy 23:59"))
+                        sEndTime = CDate(VB6.Format(Now, "dd mmm yyyy 23:59"))
                         If DateTime.Compare(sEndDateTime, sEndTime) > 0 Then sEndDateTime = sEndTime
 
                         If CDbl(arrDateTo(0)) = 0 Then
@@ -215,6 +215,8 @@ Partial Friend Class CDatabase
                             "  AND I.InvID = C.InvID "
                 If Len(sToDays) > 0 Then
                     strQuery = strQuery & "  AND (" & sToDays
+                ElseIf Len(sFromDays) > 0 Then
+                    strQuery = strQuery & "  AND (1=0"
                 Else
                     strQuery = strQuery & "  AND (WeekDay(C.StartDate) IN (" & strBHDayList & ") AND (Format(C.StartDate, ""hh:nn"")>=" & InQuotes(strBHTimeFrom) & " AND Format(C.StartDate, ""hh:nn"")<=" & InQuotes(strBHTimeTo) & ")"
                 End If
@@ -306,7 +308,7 @@ Partial Friend Class CDatabase
                         lDurationHrs = CDbl(arrBusDayFROMECD(2))
                         sStartDateTime = CDate(VB6.Format(Now, "dd mmm yyyy ") & arrBusDayFROMECD(1))
                         sEndDateTime = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lDurationHrs * 60, sStartDateTime)
-                        sEndTime = CDate(VB6.Format(Now, "dd mm yyyy 23:59"))
+                        sEndTime = CDate(VB6.Format(Now, "dd mmm yyyy 23:59"))
                         If DateTime.Compare(sEndDateTime, sEndTime) > 0 Then sEndDateTime = sEndTime
 
                         If CDbl(arrDateTo(0)) = 0 Then
@@ -361,6 +363,8 @@ Partial Friend Class CDatabase
 
                 If Len(sToDays) > 0 Then
                     strQuery = strQuery & "  AND (" & sToDays
+                ElseIf Len(sFromDays) > 0 Then
+                    strQuery = strQuery & "  AND (1=0"
                 Else
                     strQuery = strQuery & "  AND (WeekDay(C.StartDate) IN (" & strBHDayList & ") AND (Format(C.StartDate, ""hh:nn"")>=" & InQuotes(strBHTimeFrom) & " AND Format(C.StartDate, ""hh:nn"")<=" & InQuotes(strBHTimeTo) & ")"
                 End If
@@ -386,7 +390,7 @@ Partial Friend Class CDatabase
                     End If
                 End If
                 strQuery = strQuery & ")    " & strWhereClause & " " & _
-                            "    ]. AS TEMP ORDER BY IsBH DESC, " & strSortBy & ", StartDate, StartTime"
+                            "    ]. AS TEMP ORDER BY IsBH DESC, " & strSortBy & ", Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2), StartTime"
 
             Case MGlobal.enuReportType.enuWeekday
                 If Len(strDateWhere) > 0 Then strWhereClause = "AND " & strDateWhere & strWhereClause
@@ -516,7 +520,7 @@ Partial Friend Class CDatabase
                             "  WHERE C.eTagID = E.eTagID " & _
                             "  AND I.InvID = C.InvID " & _
                             "  " & strWhereClause & "" & _
-                            "]. AS TEMP ORDER BY " & strSortBy & ", StartDate, StartTime"
+                            "]. AS TEMP ORDER BY " & strSortBy & ", Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2), StartTime"
 
             Case Else
                 '//This shoudn't happen but just in case
