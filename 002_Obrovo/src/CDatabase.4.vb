@@ -276,7 +276,7 @@ Partial Friend Class CDatabase
 		' The UPDATE matched nothing, so this is a new mapping.
 		If lAffected = 0 Then
 			'record does not exist
-			strSQL = "INSERT INTO FileFormat (MIHSection, MIHVersion, FieldName, FieldPos) VALUES (" & InQuotes(strSection) & ", " & Str(Val(strVersion)) & ", " & InQuotes(strFieldName) & ", " & InQuotes(strFieldPos) & " )"
+			strSQL = "INSERT INTO FileFormat (MIHSection, MIHVersion, FieldName, FieldPos) VALUES (" & InQuotes(strSection) & ", " & Str(Val(strVersion)) & ", " & InQuotes(strFieldName) & ", " & Str(Val(strFieldPos)) & " )"
 			moConn.Execute(strSQL)
 		End If
 		
@@ -318,7 +318,7 @@ Partial Friend Class CDatabase
 		If Not oRS.EOF Then
 			' The next ProfileID is the current maximum plus one. With a max of 12 the new profile
 			' gets 13.
-			lProfileID = Val(oRS.Fields(0).Value) + 1
+			lProfileID = Val("" & oRS.Fields(0).Value) + 1
 		End If
 		
 		With oProfileToAdd
@@ -478,7 +478,7 @@ Partial Friend Class CDatabase
 		
 		'also remove associated bushours record
 		' that are no longer in use
-		strSQL = "DELETE FROM BusHours WHERE BusHoursID NOT IN (SELECT BusHoursID FROM Profiles WHERE ProfileID<>" & lProfileID & ")"
+		strSQL = "DELETE FROM BusHours WHERE BusHoursID<>0 AND BusHoursID NOT IN (SELECT BusHoursID FROM Profiles WHERE ProfileID<>" & lProfileID & ")"
 		oRS = moConn.Execute(strSQL)
 		
 		ErrExit:
