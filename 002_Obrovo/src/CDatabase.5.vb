@@ -157,7 +157,7 @@ Partial Friend Class CDatabase
                 ' at 1.2 and 1.6, a request for 1.5 gets the 1.2 position.
                 strCriteria = "SELECT TOP 1 FieldPos FROM FileFormat " & _
                 "Where MIHSection=""" & strSection & """ AND " & _
-                "MIHVersion<=" & sngVersion & " AND " & _
+                "MIHVersion<=" & sngVersion.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & _
                 "FieldName=""" & strField & """ " & _
                 "ORDER BY MIHVersion DESC"
                 data = moConn.Execute(strCriteria)
@@ -168,9 +168,10 @@ Partial Friend Class CDatabase
                     '
                     strCriteria = "SELECT TOP 1 FieldPos FROM FileFormat " & _
                     "Where MIHSection=""" & strSection & """ AND " & _
-                    "MIHVersion>=" & sngVersion & " AND " & _
+                    "MIHVersion>=" & sngVersion.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & _
                     "FieldName=""" & strField & """ " & _
                     "ORDER BY MIHVersion ASC"
+                    data.Close()
                     data = moConn.Execute(strCriteria)
                 End If
                 If data.EOF Then blnValid = False
@@ -185,6 +186,10 @@ Partial Friend Class CDatabase
                 ' and make the field position invalid so a "" is returned by GetFileField
                 '
                 mlFieldPos_a(i) = -1
+            End If
+            If Not data Is Nothing Then
+                data.Close()
+                data = Nothing
             End If
         Next i
 
@@ -206,6 +211,7 @@ ErrHandler:
         lErrNum = Err.Number
         strErrSource = "CDatabase.PrepareFieldLocations <-- " & Err.Source
         strErrDesc = Err.Description
+        ReDim mlFieldPos_a(0)
         Resume ExitSub
     End Sub
 
@@ -365,6 +371,9 @@ ErrHandler:
 		If Not data.EOF Then
 			If Val(data.Fields(0).Value) > 0 Then IsArchiveRequired = True
 		End If
+		
+		data.Close()
+		data = Nothing
 		
 ExitFunction:
 		On Error Resume Next
