@@ -112,11 +112,11 @@ Partial Friend Class CDatabase
                     strVersion = .Fields(0).Value
                     Select Case strVersion
                         Case "2.0.0", "2.1.0"
-                            strSQL = "UPDATE SystemSetting Set SystemSettingValue = '3.0.0' Where SystemSettingName = 'Version';"
-                            moConn.Execute(strSQL)
                             strSQL = "UPDATE FileFormat Set FieldPos = 11 Where MIHSection = 'MIH004' And FieldName = 'Cost';"
                             moConn.Execute(strSQL)
                             strSQL = "ALTER TABLE eTagDetails ALTER COLUMN FleetId Text(30)"
+                            moConn.Execute(strSQL)
+                            strSQL = "UPDATE SystemSetting Set SystemSettingValue = '3.0.0' Where SystemSettingName = 'Version';"
                             moConn.Execute(strSQL)
                             Application.DoEvents()
                         Case "2.1.1"
@@ -419,12 +419,20 @@ GetTripInvoices_Error:
             InvoiceTo = InvoiceFrom
         End If
 
-        sSQL = _
-        "SELECT Distinct(AcctNo) FROM Invoices " & _
-        "WHERE InvRefNo BETWEEN """ & Replace(InvoiceFrom, """", """""") & """ AND """ & Replace(InvoiceTo, """", """""") & """ " & _
-        "ORDER BY AcctNo"
+        If IsNumeric(InvoiceFrom) = True And IsNumeric(InvoiceTo) = True Then
+            sSQL = _
+            "SELECT Distinct(AcctNo) FROM Invoices " & _
+            "WHERE IsNumeric(InvRefNo) AND CDbl(InvRefNo) BETWEEN ? AND ? " & _
+            "ORDER BY AcctNo"
+            rs = OpenInvoiceQuery(sSQL, CDbl(InvoiceFrom), CDbl(InvoiceTo))
+        Else
+            sSQL = _
+            "SELECT Distinct(AcctNo) FROM Invoices " & _
+            "WHERE InvRefNo BETWEEN """ & Replace(InvoiceFrom, """", """""") & """ AND """ & Replace(InvoiceTo, """", """""") & """ " & _
+            "ORDER BY AcctNo"
 
-        rs = moConn.Execute(sSQL)
+            rs = moConn.Execute(sSQL)
+        End If
         With rs
             If .EOF = False Then
                 rc = .Fields(0).Value
