@@ -178,11 +178,11 @@ NEW_ETAG:
 				' can only mean the record already exists in the database
 				On Error Resume Next
 				strSQL = "SELECT eTagID FROM " & mstrTblETag & " WHERE " & _
-							"(AcctNo=" & QuoteSqlText(strAcctNo) & " AND " & _
-							"eTagSerial=" & QuoteSqlText(strETagSerial) & " AND " & _
-							"LPN=" & QuoteSqlText(strLPN) & " AND " & _
-							"State=" & QuoteSqlText(strState) & " AND " & _
-							"FleetID=" & QuoteSqlText(strFleetID) & ")"
+							"(AcctNo=" & QuoteSqlText(Left(strAcctNo, 20)) & " AND " & _
+							"eTagSerial=" & QuoteSqlText(Left(strETagSerial, 50)) & " AND " & _
+							"LPN=" & QuoteSqlText(Left(strLPN, 10)) & " AND " & _
+							"State=" & QuoteSqlText(Left(strState, 5)) & " AND " & _
+							"FleetID=" & QuoteSqlText(Left(strFleetID, 30)) & ")"
 				rsETag = moConn.Execute(strSQL)
 				' If the lookup finds no row, the function returns its default of 0.
 				If Not rsETag.EOF Then
@@ -426,6 +426,7 @@ BAD_ALL:
 			GoTo EXIT_PROC
 		End If
 		strAcctNo = rsInv.Fields(0).Value
+		rsInv.Close()
 
 		' update progress bar
 		If Not oProgress Is Nothing Then
@@ -497,6 +498,7 @@ BAD_ALL:
 
 EXIT_PROC:
 		On Error Resume Next
+		rsInv.Close()
 		If lErrNum <> 0 Then
 			On Error GoTo 0
 			Err.Raise(lErrNum, strErrSrc, strErrDesc)
@@ -704,6 +706,7 @@ BAD_ALL:
 
 EXIT_PROC:
 		On Error Resume Next
+		rsBusHours.Close()
 		If lErrNum <> 0 Then
 			On Error GoTo 0
 			Err.Raise(lErrNum, strErrSrc, strErrDesc)
