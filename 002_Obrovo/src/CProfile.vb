@@ -242,7 +242,7 @@ Friend Class CProfile
         ' With no matching row, every field keeps its value from construction or an earlier read,
         ' and no error is raised.
         If oRS.EOF Then
-            Exit Sub
+            GoTo ExitProc
         End If
 
         ' A null in the first column skips the whole load, so again every field keeps its earlier
@@ -269,7 +269,7 @@ Friend Class CProfile
             mvarstrDateTo = NullAsBlank(oRS.Fields("DateTo").Value)
             mvarlBusHoursID = Val(NullAsBlank(oRS.Fields("BusHoursID").Value))
             mvarlBusHoursType = Val(NullAsBlank(oRS.Fields("BusHoursType").Value))
-            mvarlRangeOption = Val(oRS.Fields("RangeOption").Value)
+            mvarlRangeOption = Val(NullAsBlank(oRS.Fields("RangeOption").Value))
             mvarstrInvoiceFrom = NullAsBlank(NullAsBlank(oRS.Fields("InvoiceFrom").Value))
             mvarstrInvoiceTo = NullAsBlank(NullAsBlank(oRS.Fields("InvoiceTo").Value))
 
@@ -277,12 +277,18 @@ Friend Class CProfile
 
 
 ExitProc:
+        If Not oRS Is Nothing Then
+            If oRS.State <> ADODB.ObjectStateEnum.adStateClosed Then oRS.Close()
+        End If
         Exit Sub
 
 ErrHandler:
         With Err
             Select Case .Number
                 Case Else
+                    If Not oRS Is Nothing Then
+                        If oRS.State <> ADODB.ObjectStateEnum.adStateClosed Then oRS.Close()
+                    End If
                     ' Every error, including an unknown column name, goes back to the caller with
                     ' "CProfile.ReadProfile <-- " put before the earlier source, so the source
                     ' shows the chain of calls.
