@@ -184,6 +184,7 @@ procError:
 			End If
 			strFileContents = strFileContents & ReadTextFileSection(m_strFileName, lStartPos, lFileReadLen, lTotalFileSize)
 			lStartPos = lStartPos + Len(strFileContents)
+			If lSectionCount > 1 Then lStartPos = lStartPos - Len(avLines(lLineCount + 1))
 			dblImportStart = VB.DateAndTime.Timer
 			
 			'Split files into records
@@ -199,7 +200,9 @@ procError:
 			pgbImport.Maximum = CInt(VB.IIf(lLineCount > 0, lLineCount, 1))
 			
 			'File Type detection
-			If VB.InStr(1, VB.Left(strFileContents, 1500), "MIHHEADER", CompareMethod.Text) Or VB.InStr(1, VB.Left(strFileContents, 1500), "MIHFILEHEADER", CompareMethod.Text) Then
+			If lSectionCount > 1 Then
+				'The file type was detected from the first section
+			ElseIf VB.InStr(1, VB.Left(strFileContents, 1500), "MIHHEADER", CompareMethod.Text) Or VB.InStr(1, VB.Left(strFileContents, 1500), "MIHFILEHEADER", CompareMethod.Text) Then
 				m_FileType = enuFileType.GATe
 				m_FileField_Separator = ","
 			ElseIf VB.InStr(1, VB.Left(strFileContents, 1500), "MIH201", CompareMethod.Text) Or VB.InStr(1, VB.Left(strFileContents, 1500), "MIH201", CompareMethod.Text) Then
@@ -338,6 +341,7 @@ procError:
 										lCostGST = Val(avDetails(20))
 										strLPN = avDetails(23)
 										strLPNState = avDetails(24)
+										strETag = ""
 										lETagSerial = g_oDB.AddETagDetails(strAcctNo, strETag, strLPN, strLPNState, "")
 										' A negative serial means the tag or vehicle could not be
 										' recorded. The import stops at this line.
@@ -604,6 +608,7 @@ procError:
 								lCostGST = Val(g_oDB.GetFileField(avDetails, CDatabase.enuFieldRef.efrDAY_CostGST))
 								strLPN = g_oDB.GetFileField(avDetails, CDatabase.enuFieldRef.efrDAY_LPN)
 								strLPNState = g_oDB.GetFileField(avDetails, CDatabase.enuFieldRef.efrDAY_LPNState)
+								strETag = ""
 
 								lETagSerial = g_oDB.AddETagDetails(strAcctNo, strETag, strLPN, strLPNState, "")
 								If lETagSerial < 0 Then
@@ -1044,6 +1049,7 @@ procError:
 		With rsInvoices2Archive
 			If .EOF Then
 				'Nothing to do
+				.Close()
 			Else
 				' GetRows gives a (field, row) array. The recordset is closed before the long
 				' export. Columns 0 to 4 must be id, account, number, start and end.
@@ -1157,7 +1163,11 @@ procError:
 									pgbImport.Refresh()
 									fraStatus.Refresh()
 									System.Windows.Forms.Application.DoEvents()
-									If UserHasCancelled(False, lInvID) Then GoTo PROC_EXIT
+									If UserHasCancelled(False, lInvID) Then
+										.Close()
+										rsTrips = Nothing
+										GoTo PROC_EXIT
+									End If
 								End If
 								lTripCount = lTripCount + 1
 								.MoveNext()
