@@ -101,7 +101,7 @@ ErrLine:
 		Else
 			' Backslashes in the path are doubled because RTF reads a single backslash as the
 			' start of a control word.
-			rtbDataFromFile.Text = Replace("{\rtf1\ansi\deff0\deftab720{\fonttbl{\f0\fswiss MS Sans Serif;}{\f2\fswiss\fprq2 Arial Narrow;}}" & vbCrLf & "\deflang1033\pard\plain\f2\fs32\b File cannot be located:\par \deflang1033\pard\plain\f0\fs32 FILENAME" & vbCrLf & "\par }", "FILENAME", Replace(m_strPathAndFile, "\", "\\"))
+			rtbDataFromFile.Rtf = Replace("{\rtf1\ansi\deff0\deftab720{\fonttbl{\f0\fswiss MS Sans Serif;}{\f2\fswiss\fprq2 Arial Narrow;}}" & vbCrLf & "\deflang1033\pard\plain\f2\fs32\b File cannot be located:\par \deflang1033\pard\plain\f0\fs32 FILENAME" & vbCrLf & "\par }", "FILENAME", Replace(m_strPathAndFile, "\", "\\"))
 		End If
 		
 		rtbDataFromFile.ReadOnly = True
