@@ -175,12 +175,12 @@ ErrLabel:
 
     Private Sub cmdLoadProfile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdLoadProfile.Click
 
-        ' Each load replaces the shared g_oDB with a new object. This runs before On Error, so a
-        ' failure here does not reach DisplayError.
+        On Error GoTo ErrLabel
+
+        ' Each load replaces the shared g_oDB with a new object. A failure here is shown by
+        ' DisplayError.
         g_oDB = New CDatabase
         g_oDB.Initialise()
-
-        On Error GoTo ErrLabel
 
         Dim rstProfiles As Recordset
         rstProfiles = g_oDB.GetProfiles(True)
@@ -215,11 +215,11 @@ ErrLabel:
     End Sub
     Private Sub cmdManageInvoices_Click(ByVal Sender As Object, ByVal e As System.EventArgs) Handles cmdManageInvoices.Click
 
-        ' As with loading, g_oDB is replaced before the error handler is set.
+        On Error GoTo ErrLabel
+
+        ' As with loading, g_oDB is replaced, and a failure here is shown by DisplayError.
         g_oDB = New CDatabase
         g_oDB.Initialise()
-
-        On Error GoTo ErrLabel
 
         Dim rstInvoices As Recordset
         rstInvoices = g_oDB.GetInvoices(True)
@@ -322,10 +322,13 @@ ErrLabel:
                 ' Cutting at 256 and then back to just before the last | keeps only whole entries.
                 ' If a | falls at position 256, the result is exactly 255 characters. An entry
                 ' that straddles the limit is dropped whole. With no | in the first 256
-                ' characters, InStrRev gives 0, Left gets -1 and raises an error, and nothing is
-                ' saved.
+                ' characters, the list is cut to 255 characters.
                 .strAcctIDs = VB.Left((.strAcctIDs), 256)
-                .strAcctIDs = VB.Left((.strAcctIDs), InStrRev((.strAcctIDs), "|") - 1)
+                If InStrRev((.strAcctIDs), "|") > 0 Then
+                    .strAcctIDs = VB.Left((.strAcctIDs), InStrRev((.strAcctIDs), "|") - 1)
+                Else
+                    .strAcctIDs = VB.Left((.strAcctIDs), 255)
+                End If
             End If
             ' Fleet IDs, plates and e-Tags use the same split and the same whole-entry cut as the
             ' account IDs.
@@ -336,7 +339,11 @@ ErrLabel:
                     GoTo ExitProc
                 End If
                 .strFleetIDs = VB.Left((.strFleetIDs), 256)
-                .strFleetIDs = VB.Left((.strFleetIDs), InStrRev((.strFleetIDs), "|") - 1)
+                If InStrRev((.strFleetIDs), "|") > 0 Then
+                    .strFleetIDs = VB.Left((.strFleetIDs), InStrRev((.strFleetIDs), "|") - 1)
+                Else
+                    .strFleetIDs = VB.Left((.strFleetIDs), 255)
+                End If
             End If
             .strLPNs = Replace(txtLPNs.Text, Chr(13) & Chr(10), "|")
             If Len((.strLPNs)) > 255 Then
@@ -345,7 +352,11 @@ ErrLabel:
                     GoTo ExitProc
                 End If
                 .strLPNs = VB.Left((.strLPNs), 256)
-                .strLPNs = VB.Left((.strLPNs), InStrRev((.strLPNs), "|") - 1)
+                If InStrRev((.strLPNs), "|") > 0 Then
+                    .strLPNs = VB.Left((.strLPNs), InStrRev((.strLPNs), "|") - 1)
+                Else
+                    .strLPNs = VB.Left((.strLPNs), 255)
+                End If
             End If
             .strETags = Replace(txtTags.Text, Chr(13) & Chr(10), "|")
             If Len((.strETags)) > 255 Then
@@ -354,7 +365,11 @@ ErrLabel:
                     GoTo ExitProc
                 End If
                 .strETags = VB.Left((.strETags), 256)
-                .strETags = VB.Left((.strETags), InStrRev((.strETags), "|") - 1)
+                If InStrRev((.strETags), "|") > 0 Then
+                    .strETags = VB.Left((.strETags), InStrRev((.strETags), "|") - 1)
+                Else
+                    .strETags = VB.Left((.strETags), 255)
+                End If
             End If
             ' Dates and invoice numbers are stored as typed, with no checks here.
             .strDateFrom = txtDateFrom.Text
