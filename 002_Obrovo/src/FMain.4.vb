@@ -237,6 +237,7 @@ Partial Friend Class FMain
             oMyExcel.Visible = True
         End If
 
+CleanupReport:
         ' Cleanup errors must not jump back into ErrorHandler.
         On Error Resume Next
         ' Cleanup
@@ -272,6 +273,7 @@ ErrorHandler:
             oMyExcel.Quit()
         End If
 
+        Resume CleanupReport
     End Sub
 #End Region
 
