@@ -197,7 +197,7 @@ Partial Friend Class FMain
             If Not rstProcess.EOF Then                          ' Exceeds # of rows per sheet, continue report on next sheet
                 iSheet = ContinueNextSheet(oXL, iSheet, strTemplate_2, False, (lRecordCount - (iRowCount * m_MAX_ROWS)) < m_MAX_ROWS)
                 iRowCount = iSheet - iSheetNameCounter_BH
-                PrepareReportInfo(enuReportType.enuBusHours, bReportRangeByInvoice, strReportRange, strInvoice, strAcctRange, strBusinessHours, oXL, strSheet_1 & " " & iRowCount)
+                PrepareReportInfo(enuReportType.enuBusHoursDetailed, bReportRangeByInvoice, strReportRange, strInvoice, strAcctRange, strBusinessHours, oXL, strSheet_1 & " " & iRowCount)
             End If
         Loop
 
@@ -377,7 +377,7 @@ ErrorHandler:
             Next k
 
             ' Removes the trailing ", " after the last day.
-            strBusinessHours = VB.Left(strBusinessHours, Len(strBusinessHours) - 2)
+            If Len(strBusinessHours) > 0 Then strBusinessHours = VB.Left(strBusinessHours, Len(strBusinessHours) - 2)
         Else
 
             aBusDayList = Split(strBHDayList, ",")
