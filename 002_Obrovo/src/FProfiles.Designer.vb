@@ -169,7 +169,7 @@
         '
         'FProfiles
         '
-        Me.AcceptButton = Me.cmdDelete
+        Me.AcceptButton = Me.cmdUpdate
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 14.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Control
