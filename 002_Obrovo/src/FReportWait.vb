@@ -121,9 +121,9 @@ PROC_ERR:
         Set(ByVal Value As Boolean)
             If Value = True Then
             Else
-                ' The designer leaves the default range of 0 to 100, and Increment clamps at
-                ' Maximum, so adding 100 always fills the bar. For example, 40 becomes 100.
-                gifProgress.Increment(100)
+                ' Resuming redraws the bar at its current value; the caller still sets the value
+                ' as the report advances.
+                gifProgress.Refresh()
             End If
         End Set
 
