@@ -1,6 +1,8 @@
 Option Strict Off
 Option Explicit On
 
+Imports System.Runtime.InteropServices
+
 Module MFolderBrowse
 
 	Private Const mMOD_NAME As String = "MFolderBrowse"
@@ -32,6 +34,13 @@ Module MFolderBrowse
 	Private Const BFFM_SETSTATUSTEXT As Decimal = WM_USER + 100
 	Private Const BFFM_SETSELECTION As Decimal = WM_USER + 102
 
+	Private Delegate Function BrowseCallbackProcDelegate(ByVal hWnd As Integer, ByVal uMsg As Integer, ByVal lp As Integer, ByVal pData As Integer) As Integer
+
+	''' <summary>
+	''' Held at module level so the callback stays alive while the dialog is open.
+	''' </summary>
+	Private pCallback As BrowseCallbackProcDelegate
+
 	''' <summary>
 	''' Kept at module level so the browse callback, which receives only a window handle and
 	''' message, can read it.
@@ -51,6 +60,7 @@ Module MFolderBrowse
 		Dim udtBI As BrowseInfo
 		Dim iFolderID As Integer
 		Dim szPath As String
+		Dim pTitle As IntPtr
 
 		' Save initial path globally
 		pInitPath = ""
@@ -65,7 +75,10 @@ Module MFolderBrowse
 		With udtBI
 			' Gather Browse Info structure components:
 			.hwndOwner = hWnd
-			.lpszTitle = lstrcat(szTitle, "")  ' Zero terminate title
+			pTitle = Marshal.StringToHGlobalAnsi(szTitle)
+			.lpszTitle = pTitle.ToInt32()  ' Zero terminate title
+			pCallback = AddressOf BrowseCallbackProc
+			.lpfnCallback = Marshal.GetFunctionPointerForDelegate(pCallback).ToInt32()
 			If fIncludeNetwork Then
 				.ulFlags = BIF_RETURNONLYFSDIRS Or BIF_STATUSTEXT
 			Else
@@ -77,6 +90,7 @@ Module MFolderBrowse
 
 		' Invoke the dialog box:
 		iFolderID = SHBrowseForFolder(udtBI)
+		Marshal.FreeHGlobal(pTitle)
 		' Zero means the user cancelled; otherwise it is an item ID list for the chosen folder.
 		If iFolderID Then
 			' Yes, get the path:
@@ -117,6 +131,7 @@ ErrHandler:
 		On Error GoTo ErrHandler
 
 		Dim szPath As String
+		Dim pStr As IntPtr
 
 		szPath = Space(MAX_PATH)
 		Select Case uMsg
@@ -124,7 +139,9 @@ ErrHandler:
 				szPath = pInitPath
 				' A wParam of -1 (True) tells the dialog that lParam is a path string rather than
 				' an item ID list.
-				SendMessageLong(hWnd, BFFM_SETSELECTION, -1, lstrcat(szPath, ""))
+				pStr = Marshal.StringToHGlobalAnsi(szPath)
+				SendMessageLong(hWnd, BFFM_SETSELECTION, -1, pStr.ToInt32())
+				Marshal.FreeHGlobal(pStr)
 			Case BFFM_SELCHANGED
 				SHGetPathFromIDList(lp, szPath)
 				szPath = Left(szPath, InStr(szPath, vbNullChar) - 1)  ' Strip extra null characters
@@ -132,7 +149,9 @@ ErrHandler:
 				' unchanged.
 				If Len(szPath) > 0 Then
 					szPath = szPath & IIf(Right(szPath, 1) = "\", "", "\") ' Add final backslash
-					SendMessageLong(hWnd, BFFM_SETSTATUSTEXT, 0, lstrcat(szPath, ""))
+					pStr = Marshal.StringToHGlobalAnsi(szPath)
+					SendMessageLong(hWnd, BFFM_SETSTATUSTEXT, 0, pStr.ToInt32())
+					Marshal.FreeHGlobal(pStr)
 				End If
 		End Select
 
