@@ -79,7 +79,7 @@ Module MGridUtils
         ' Remove empty rows at the top of the grid
         If ctlGrid.Rows > 2 Then
             On Error Resume Next
-            Do While ctlGrid.get_TextMatrix(1, 1) = ""
+            Do While ctlGrid.Rows > 2 AndAlso ctlGrid.get_TextMatrix(1, 1) = ""
                 ctlGrid.RemoveItem(1)
             Loop
             Err.Clear()
@@ -138,7 +138,7 @@ Err_Routine:
                 If .get_TextMatrix(0, lCol) <> "ID" Then
                     For lRow = 0 To oMSFlexGrid.Rows - 1
                         strText = .get_TextMatrix(lRow, lCol)
-                        lWidth = .FindForm().Equals(strText).ToString().Length
+                        lWidth = VB6.PixelsToTwipsX(TextRenderer.MeasureText(strText, oMSFlexGrid.Font).Width)
                         If lWidth > lMaxWidth Then
                             lMaxWidth = lWidth
                         End If
@@ -249,8 +249,8 @@ Err_Routine:
             For lRow = 1 To .Rows - 1
                 .Row = lRow
                 .Col = 0
-                If IsNothing(.CellPicture) Then
-                    MessageBox.Show("There are no invoices to archive")
+                If IsNothing(.CellPicture) OrElse Not .CellPicture.Equals(oSelectedPic.Image) Then
+                    ' Rows without the selected picture are not included.
                 ElseIf fReturnIDs Then
                     ' With fReturnIDs set, column 1, the first record field, supplies the ID.
                     strItems = strItems & .get_TextMatrix(lRow, 1) & strDelim
@@ -339,13 +339,14 @@ Err_Routine:
                     .CellPicture = picUnchecked.Image
                     .CellBackColor = Color.Black
                 End If
-                ' In single-select mode, a later match unticks the picture of the earlier row, so
-                ' the last matching row is returned.
+                ' In single-select mode, a later match unticks the picture and background of the
+                ' earlier row, so the last matching row is returned.
                 If fTick And enuGridViewType = MGlobal.enuViewType.enuSingleSelect Then
                     If Not (.Row = lSelectedRow) And lSelectedRow > 0 Then
                         lTempRow = .Row
                         .Row = lSelectedRow
                         .CellPicture = picUnchecked.Image
+                        .CellBackColor = Color.Black
                         lSelectedRow = lTempRow
                     Else
                         lSelectedRow = .Row
@@ -400,9 +401,9 @@ Err_Routine:
             For lRow = 1 To .Rows - 1
                 .Row = lRow
                 .Col = 0
-                ' Only the picture changes. Background colours set by TickSelectedItems stay as
-                ' they were.
+                ' The picture and the background colour change together, matching TickSelectedItems.
                 .CellPicture = IIf(fSelectAll, picChecked.Image, picUnchecked.Image)
+                .CellBackColor = IIf(fSelectAll, Color.White, Color.Black)
             Next lRow
             .Redraw = True
         End With
