@@ -7,8 +7,12 @@ Module MHideCaret
     ''' </summary>
     Private m_strHWnds As String
 
+    Private Delegate Function WndProcDelegate(ByVal hWnd As Integer, ByVal lWinMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+
+    ' Held for the life of the module so the procedure passed to Windows is not collected.
+    Private m_dlgWndProc As WndProcDelegate = AddressOf NewWindowProc
+
     Private Declare Function CallWindowProc Lib "user32" Alias "CallWindowProcA" (ByVal lpPrevWndFunc As Integer, ByVal hWnd As Integer, ByVal Msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    Private Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hWnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
     Private Declare Function HideCaret Lib "user32" (ByVal hWnd As Integer) As Integer
 
     ' PARAMETERS: hWndTextBox - Handle of text box
@@ -26,6 +30,8 @@ Module MHideCaret
 
         ' Searching for "|hWnd|" skips windows that are already listed, and 12 does not match 112.
         If Not InStr(1, m_strHWnds, "|" & CStr(hWndTextBox) & "|") > 0 Then
+            ' GWL_WNDPROC
+            lPrevWndProc = SetWindowLong(hWndTextBox, -4, System.Runtime.InteropServices.Marshal.GetFunctionPointerForDelegate(m_dlgWndProc).ToInt32())
             m_strHWnds = m_strHWnds & "|" & CStr(hWndTextBox) & "|" & CStr(lPrevWndProc)
         End If
 

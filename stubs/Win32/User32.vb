@@ -1,6 +1,6 @@
 ' Stands in for the user32 window and cursor functions (FindWindowA, IsIconic, ShowWindow,
-' SetForegroundWindow, LoadCursorA, SetCursor). Windows are the top-level windows of the X display
-' the program runs on, reached through libX11; a window handle is its X window id.
+' SetForegroundWindow, LoadCursorA, SetCursor, SetWindowLongA). Windows are the top-level windows
+' of the X display the program runs on, reached through libX11; a window handle is its X window id.
 Public Module User32
 
     Private Const IconicState As Integer = 3
@@ -130,6 +130,14 @@ Public Module User32
     Public Function SetCursor(ByVal hCursor As Integer) As Integer
         SetCursor = Cursor.Current.Handle.ToInt32
         If m_colCursors.ContainsKey(hCursor) Then Cursor.Current = m_colCursors(hCursor)
+    End Function
+
+    ''' <summary>
+    ''' Windows Forms under Mono gives no way to replace a window's procedure, so the window keeps its
+    ''' own and 0 is returned, as Windows does when the call fails.
+    ''' </summary>
+    Public Function SetWindowLong(ByVal hWnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
+        SetWindowLong = 0
     End Function
 
     ''' <summary>Runs the work on a connection of its own to the display of DISPLAY, ignoring X errors meanwhile.</summary>
