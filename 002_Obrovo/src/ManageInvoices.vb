@@ -151,13 +151,15 @@ PROC_ERR:
 						' file 2 of 5 asks about "the remaining 3 invoices".
 						If intCurrFile < intTotalFiles And intTotalFiles > 1 Then
 							If Not YesNoBox("Would you like to import the remaining " & IIf(intTotalFiles - intCurrFile = 1, "invoice", intTotalFiles - intCurrFile & " invoices") & "?", Me.Text, True) Then
-								' This jump skips the record count update below, but the success
+								' The record count is updated before this jump, and the success
 								' summary still runs.
+								RecordsNumber.Text = grdViewInvoices.RowCount.ToString & IIf(grdViewInvoices.RowCount = 1, " Record", " Records")
 								GoTo PROC_EXIT
 							End If
 						End If
 					End If
 				End With
+				oFile.Dispose()
 			Next strFile
 			intCurrFile = 0
 		End If
@@ -170,6 +172,7 @@ PROC_EXIT:
 			On Error GoTo 0
 			DisplayError(Me.Text, lngErrNum, strErrSource, strErrDesc, False)
 		End If
+		If oFile IsNot Nothing Then oFile.Dispose()
 		oCancel = New CMousePtr
 		m_oSourceRecordset = g_oDB.GetInvoices(True)
 		If intSuccessfullCount > 0 Then
@@ -322,8 +325,9 @@ PROC_ERR:
             Next
         Next
         'hide from grid view archived items
-        idarray = Split(strIDs, "|")
-        invoiceArray = Split(strIDs, "|")
+        idarray = Split(strInvIDs, "|")
+        invoiceArray = Split(strInvIDs, "|")
+        count = invoiceArray.Length - 1
         grdViewInvoices.DataSource = MyTable
         ' This loop also visits the empty last element, which matches no row.
         For intRowLoop = 0 To idarray.Length - 1
