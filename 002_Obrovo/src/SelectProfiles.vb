@@ -39,6 +39,7 @@ Public Class SelectProfiles
 
         On Error GoTo ErrLabel
 
+        m_fCancelled = True
         m_oSourceRecordset = oRS
         MyTable.Clear()
         MyAdapter.Fill(MyTable, m_oSourceRecordset)
