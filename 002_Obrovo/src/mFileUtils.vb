@@ -66,7 +66,7 @@ Private Declare Function GetFileVersionInfo _
 Public Declare Function LoadLibrary Lib "kernel32" Alias "LoadLibraryA" (ByVal lpLibFileName As String) As Integer
 Public Declare Function GetProcAddress Lib "kernel32" (ByVal hModule As Integer, ByVal lpProcName As String) As Integer
 Public Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As Integer) As Integer
-Private Declare Function StrFormatByteSize Lib "shlwapi" Alias "StrFormatByteSizeA" (ByVal dw As Integer, ByVal pszBuf As String, ByRef cchBuf As Integer) As String
+Private Declare Function StrFormatByteSize Lib "shlwapi" Alias "StrFormatByteSizeA" (ByVal dw As Integer, ByVal pszBuf As String, ByVal cchBuf As Integer) As Integer
 Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
 Private Declare Function GetShortPathName Lib "kernel32" Alias "GetShortPathNameA" (ByVal lpszLongPath As String, ByVal lpszShortPath As String, ByVal cchBuffer As Integer) As Integer
 Private Declare Function GetLongPathName Lib "kernel32" Alias "GetLongPathNameA" (ByVal lpszShortPath As String, ByVal lpszLongPath As String, ByVal cchBuffer As Integer) As Integer
@@ -130,15 +130,15 @@ Public Function GetFileDate(ByVal strFilename As String, ByRef strFileDate As St
 
 Exit_Procedure:
 
+    ' close lFileHandle if set
+    If lFileHandle Then CloseFile(lFileHandle)
+
     If lErrCode Then
         ' Error trapping is turned off first so that the raise goes to the caller instead of
         ' jumping back into Err_Handler.
         On Error GoTo 0
         Err.Raise(lErrCode, strErrSource, strErrDescription)
     End If
-
-    ' close lFileHandle if set
-    If lFileHandle Then CloseFile(lFileHandle)
 
     Exit Function
 
@@ -640,7 +640,7 @@ Public Function FormatFileSize(ByVal lNumBytes As Integer) As String
     strBuf = Space(MAX_PATH)
 
     'call
-    strBuf = StrFormatByteSize(lNumBytes, strBuf, Len(strBuf))
+    StrFormatByteSize(lNumBytes, strBuf, Len(strBuf))
 
     'return
     FormatFileSize = MGlobal.TrimNull(strBuf)
@@ -1228,7 +1228,7 @@ Public Function FileExecute(ByVal strFilename As String, ByVal strParameters As 
     ' trigger the "Open With" dialog through RUNDLL32.
     If lInstance < 32 Then
         ' check for association
-        lInstance = ShellExecute(hWnd, "open", "RUNDLL32.EXE", "shell32.dll,OpenAs_RunDLL " & strFilename & " " & strParameters, strViewPath, 1)
+        lInstance = ShellExecute(hWnd, "open", "RUNDLL32.EXE", "shell32.dll,OpenAs_RunDLL " & Chr(34) & strFilename & Chr(34), strViewPath, 1)
     End If
 
     FileExecute = lInstance
@@ -1347,8 +1347,7 @@ Public Function ReadTextFile(ByVal strFilename As String) As String
         Err.Raise(53)
     End If
 
-    ' The byte length from FileLen is used as the number of characters to read. It is also checked
-    ' against the 12,800,000-byte limit below.
+    ' The byte length from FileLen is checked against the 12,800,000-byte limit below.
     lLen = FileLen(strFilename)
 
 
@@ -1357,6 +1356,9 @@ Public Function ReadTextFile(ByVal strFilename As String) As String
         'error - out of memory
         Err.Raise(14)
     End If
+
+    ' number of characters to read, which multi-byte text makes smaller than the byte count
+    lLen = System.Text.Encoding.Default.GetCharCount(File.ReadAllBytes(strFilename))
 
     ' open file
     lFile = FreeFile()
@@ -1436,8 +1438,8 @@ Public Function ReadTextFileSection(ByVal strFilename As String, ByVal lStartPos
 
     ' Checking the validity of the start pos and the buffer size against actual file size.
     ' these checks written because The Files String may have more text than the file has yet.
-    If lStartPos >= lFileLen Then  ' beyond end of file...
-        ' A start position equal to or past the file length counts as the end. It gives an empty
+    If lStartPos > lFileLen Then  ' beyond end of file...
+        ' A start position past the file length counts as the end. It gives an empty
         ' string and 0 remaining.
         lLenRemaining = 0
         ReadTextFileSection = ""
@@ -1445,7 +1447,7 @@ Public Function ReadTextFileSection(ByVal strFilename As String, ByVal lStartPos
     End If
 
     ' adjust remaining length if past start
-    lLenRemaining = lFileLen - lStartPos
+    lLenRemaining = lFileLen - lStartPos + 1
     ' adjust the len to read if its higher than what we have in the file
     If lLenToRead > lLenRemaining Then lLenToRead = lLenRemaining
 
