@@ -45,11 +45,11 @@ Partial Friend Class FMain
         Dim strDesc As Object
         Dim l_strTotalRow As String
 
+        On Error GoTo ERROR_Renamed
+
         ' A new database object replaces the global one on each run.
         g_oDB = New CDatabase
         g_oDB.Initialise()
-
-        On Error GoTo ERROR_Renamed
 
         Dim l_bRangeByDate As Boolean = radRange(0).Checked
         Dim l_bRangeByInvoice As Boolean = radRange(1).Checked
