@@ -164,7 +164,7 @@ Public Class DatabaseTests
         Assert.True(oRS.EOF)
     End Sub
 
-    ''' <summary>A report covers the costs in its date range, or those of its invoice range (numbers with a prefix) or single invoice.</summary>
+    ''' <summary>A report covers the costs in its date range, or those of its invoice range (numbers with a prefix, or plain numbers) or single invoice; detailed rows run in date order across months.</summary>
     <Fact>
     Public Sub ReportsFilterByDateRangeOrInvoiceRange()
         Dim oDB As CDatabase = FreshDatabase()
@@ -174,6 +174,21 @@ Public Class DatabaseTests
         Assert.Equal("T1|3|$10.10", Row(Report(oDB, enuReportType.enuSummary, "", "", True, "inv1", ""), "eTagSerial", "Trips", "Total"))
         Assert.Equal("INV1, INV2", oDB.GetTripInvoices("INV0", "INV9"))
         Assert.Equal("01/06/2010 to 31/07/2010", oDB.GetTripDateRangeFromInvoice("INV1", "INV2"))
+
+        ' A detailed report over two months lists each tag's trips in date order.
+        oDB.AddCostDetails(oDB.AddInvoiceDetails("A1", "INV3", "01-Jul-2010 00:00:00", "31-Jul-2010 00:00:00", "inv3.txt"), oDB.AddETagDetails("A1", "T1", "ABC", "NSW", "F1"), "03-Jul-2010 10:00:00", 1, 0.1, 0, 0, True)
+        Dim oRS As ADODB.Recordset = Report(oDB, enuReportType.enuWeekdayDetailed, "01/06/2010", "31/07/2010")
+        Dim aDates As New List(Of String)
+        Do Until oRS.EOF
+            aDates.Add(Row(oRS, "eTagSerial", "Expr1000"))
+            oRS.MoveNext()
+        Loop
+        Assert.Equal({"T1|2010/06/07", "T1|2010/06/07", "T1|2010/06/08", "T1|2010/06/12", "T1|2010/07/03", "T2|2010/07/07"}, aDates)
+
+        ' Numeric invoice numbers are a numeric range for the report's accounts too.
+        oDB.AddInvoiceDetails("A9", "9", "01-Aug-2010 00:00:00", "31-Aug-2010 00:00:00", "inv9.txt")
+        oDB.AddInvoiceDetails("A10", "10", "01-Sep-2010 00:00:00", "30-Sep-2010 00:00:00", "inv10.txt")
+        Assert.Equal("A10, A9", oDB.GetTripAccountsByInvoice("9", "10", ""))
     End Sub
 
     ''' <summary>A database from before 2.0 (no SystemSetting) gets the table, the new columns and layout rows; a 2.1.1 one becomes 3.0.0.</summary>

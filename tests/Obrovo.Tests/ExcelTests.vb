@@ -104,6 +104,13 @@ Public Class ExcelTests
         Assert.Equal({"TAG8", "0", "2024/03/07", "", "1.1"}, {2, 6, 10, 12, 15}.Select(Function(c) Row(oTrips, 12, 15)(c - 1)))
         Assert.Equal({3, 13.2, 1.65, 1.35}, {6, 14, 15, 16}.Select(Function(c) Num(oTrips, "13," & c)))
         Assert.Equal(13, LastRow(oTrips))
+
+        ' A workbook that cannot be saved is reported.
+        Using oForm As New FMain, oWait As New FWait
+            DialogAnswers.Answer(DialogResult.OK)
+            GetType(FMain).GetMethod("GenerateExcelReportWeekday", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oForm, {Path.GetTempPath(), g_oDB.GetReportRecordCount(), oWait, "01/03/2024", "31/03/2024", False, "", "", SORT, True})
+        End Using
+        Assert.Contains(DialogAnswers.Seen, Function(s) s.Contains("Unable to write to the selected filename."))
     End Sub
 
     ''' <summary>

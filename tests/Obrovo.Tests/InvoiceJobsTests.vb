@@ -1,13 +1,13 @@
 ''' <summary>The invoice jobs as a user runs them: the archive prompt at start-up, and Manage Invoices with its Import, Archive and Delete buttons.</summary>
 Public Class InvoiceJobsTests
 
-    ''' <summary>A GATe invoice in the shipped version 1.0 layout: one trip, one fee, one day pass.</summary>
+    ''' <summary>A GATe invoice in the shipped version 1.0 layout: one trip, one day pass, one fee.</summary>
     Private Shared Function GateText(Optional ByVal strYear As String = "2024") As String
         Return String.Join(vbCrLf, "MIHHEADER,1.0",
             "MIH005,ACC1001,INV5001,#0101,#0131",
             "MIH004,012345678901,ABC123,NSW,G01,#0105083000,G05,#0105084500,FLEET1,,,5.50,0.50,,,,,M7",
-            "MIH010,#0110000000,VEHICLE,ABC123 NSW,Account fee,,10.00,1.00",
             "MIH009,#0112000000,XYZ789,VIC,15.00,1.50",
+            "MIH010,#0110000000,VEHICLE,ABC123 NSW,Account fee,,10.00,1.00",
             "MIH999,END").Replace("#", strYear)
     End Function
 
@@ -15,8 +15,8 @@ Public Class InvoiceJobsTests
         "MIH202|INV9001|||||20240101|20240131",
         "MIH205|INV9001|ACC9001",
         "MIH220|INV9001|TRIP|||||M7||012345678901||||20240105083000|20240105084500|||||5.50|0.50|GANTRY-A|GANTRY-B|ABC123|NSW|FLEET1|||||||Westlink M7",
-        "MIH220|INV9001|FEE||||||VEHICLE|||||20240110000000||||||10.00|1.00|||ABC123|NSW",
         "MIH220|INV9001|DAYPASS|||||||||20240112000000||||||||15.00|1.50|||XYZ789|VIC",
+        "MIH220|INV9001|FEE||||||VEHICLE|||||20240110000000||||||10.00|1.00|||ABC123|NSW",
         "MIH999|END")
 
     ''' <summary>Writes invoice files (name, text, name, text...) with CRLF line ends into a fresh temp folder and gives their paths.</summary>
@@ -116,6 +116,15 @@ Public Class InvoiceJobsTests
             Assert.Equal("ACC1001|INV5001|gate.txt;ACC9001|INV9001|glide.txt / 2 Records", Grid(oForm))
             Assert.Equal({"2/1", "2/1"}, {Costs(oForm, 0), Costs(oForm, 1)})
             Assert.Equal("ABC123, FLEET1, 012345678901", String.Join(", ", {enuIDType.enuLPN, enuIDType.enuFleetID, enuIDType.enuETag}.Select(Function(t) g_oDB.SelectIDs(t).Fields(0).Value)))
+            ' The day passes, which follow a trip, carry no eTag.
+            g_oDB.CreateReportSQL(enuReportType.enuSummary, "01/01/2024", "31/01/2024", "", "", "", "", "AcctNo, FleetID, eTagSerial, LPN", False, "", "")
+            Dim oRS As ADODB.Recordset = g_oDB.CreateCurrentReport()
+            Dim aRows As New List(Of String)
+            Do Until oRS.EOF
+                aRows.Add(oRS.Fields("AcctNo").Value & "|" & oRS.Fields("eTagSerial").Value & "|" & oRS.Fields("LPN").Value)
+                oRS.MoveNext()
+            Loop
+            Assert.Equal({"ACC1001||XYZ789", "ACC9001||XYZ789"}, aRows.Where(Function(s) s.EndsWith("XYZ789")))
 
             Import(oForm, {aFiles(1)}, DialogResult.No)
             Assert.Contains(DialogAnswers.Seen, Function(s) s.Contains("has already been imported"))
@@ -133,7 +142,9 @@ Public Class InvoiceJobsTests
         Dim aFiles() As String = SampleFiles("format.txt", String.Join(vbCrLf, "FFHEADER,9.0",
             "FF001,MIHHEADER,9.0,FileVer,1", "FF001,MIH005,9.0,AcctNo,2", "FF001,MIH005,9.0,InvNo,1", "FF001,MIH005,9.0,InvStartDate,3", "FF001,MIH005,9.0,InvEndDate,4",
             "FF001,MIH004,9.0,eTag,1", "FF001,MIH004,9.0,CostDate,2", "FF001,MIH004,9.0,Cost,3", "FF001,MIH004,9.0,CostGST,4", "FF001,MIH004,9.0,FleetID,5"),
-            "gate9.txt", String.Join(vbCrLf, "MIHHEADER,9.0", "MIH005,INV7001,ACC7001,20240101,20240131", "MIH004,012345678901,20240105083000,5.50,0.50,FLEET9", "MIH999,END"))
+            "gate9.txt", String.Join(vbCrLf, "MIHHEADER,9.0", "MIH005,INV7001,ACC7001,20240101,20240131", "MIH004,012345678901,20240105083000,5.50,0.50,FLEET9"))
+        ' The last line of this file has no line break after it.
+        File.WriteAllText(aFiles(1), File.ReadAllText(aFiles(1)).TrimEnd())
         Using oForm As ManageInvoices = OpenManageInvoices()
             Import(oForm, {aFiles(0)}, DialogResult.OK)
             Assert.Contains(DialogAnswers.Seen, Function(s) s.Contains("The selected file was successfully imported."))
@@ -145,23 +156,26 @@ Public Class InvoiceJobsTests
         End Using
     End Sub
 
-    ''' <summary>J6: Archive copies the ticked invoice's source file, imported in this run, to Archives\AcctNo\ as InvNo_EndDate.txt and takes the invoice out of the database.</summary>
+    ''' <summary>J6: Archive copies the ticked invoice's source file, imported in this run, to Archives\AcctNo\ as InvNo_EndDate.txt and takes the invoice out of the database; a ticked invoice with no such file stays.</summary>
     <Fact>
     Public Sub ArchiveCopiesTheSourceFileAndRemovesTheInvoice()
         Dim aFiles() As String = SampleFiles("TIM_INV5001.txt", GateText())
         Dim strArchive As String = (GetAppPath() & "Archives/ACC1001/INV5001_20240131.txt").Replace("\", "/")
         If File.Exists(strArchive) Then File.Delete(strArchive)
         Using oForm As ManageInvoices = OpenManageInvoices()
+            ' An invoice imported before this run has no source file to copy, so it stays.
+            g_oDB.AddInvoiceDetails("A2", "INV2", "01-Jul-2010 00:00:00", "31-Jul-2010 00:00:00", "inv2.txt")
             Import(oForm, aFiles, DialogResult.OK)
             oForm.grdViewInvoices.Rows(0).Cells(0).Value = True
+            oForm.grdViewInvoices.Rows(1).Cells(0).Value = True
             DialogAnswers.Answer(DialogResult.Yes)
             oForm.cmdArchive.PerformClick()
-            Assert.Contains(DialogAnswers.Seen, Function(s) s.Contains("You have selected to archive 1 invoice."))
+            Assert.Contains(DialogAnswers.Seen, Function(s) s.Contains("You have selected to archive 2 invoices."))
             Assert.Contains(DialogAnswers.Seen, Function(s) s.Contains("1 invoice has been archived successfully"))
-            Assert.Equal(" / 0 Records", Grid(oForm))
+            Assert.Equal("A2|INV2|inv2.txt / 1 Record", Grid(oForm))
         End Using
         Assert.Equal(File.ReadAllText(aFiles(0)), File.ReadAllText(strArchive))
-        Assert.True(g_oDB.GetInvoices().EOF)
+        Assert.Equal("INV2", g_oDB.GetInvoices().Fields("InvRefNo").Value)
     End Sub
 
     ''' <summary>J7: Delete removes the ticked invoice from the grid and the database after Yes.</summary>
