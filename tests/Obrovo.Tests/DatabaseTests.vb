@@ -10,7 +10,7 @@ Public Class DatabaseTests
     ''' <summary>Makes a fresh obrovo.mdb beside the program from obrovo.sql plus any further SQL, and opens it as g_oDB, as Sub Main does.</summary>
     Friend Shared Function FreshDatabase(Optional ByVal strMoreSql As String = "", Optional ByVal bOpen As Boolean = True) As CDatabase
         Dim strDir As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until File.Exists(Path.Combine(strDir, "002_Obrovo/src/obrovo.sql"))
+        Do Until File.Exists(Path.Combine(strDir, "Obrovo/src/obrovo.sql"))
             strDir = Path.GetDirectoryName(strDir.TrimEnd("/"c))
         Loop
         For Each strFile As String In {DbFile(), DbFile() & "-journal"}
@@ -18,7 +18,7 @@ Public Class DatabaseTests
         Next
         Dim oStart As New Diagnostics.ProcessStartInfo("sqlite3", """" & DbFile() & """") With {.RedirectStandardInput = True, .UseShellExecute = False}
         Using oProcess As Diagnostics.Process = Diagnostics.Process.Start(oStart)
-            oProcess.StandardInput.Write(File.ReadAllText(Path.Combine(strDir, "002_Obrovo/src/obrovo.sql")) & strMoreSql)
+            oProcess.StandardInput.Write(File.ReadAllText(Path.Combine(strDir, "Obrovo/src/obrovo.sql")) & strMoreSql)
             oProcess.StandardInput.Close()
             oProcess.WaitForExit()
         End Using
