@@ -438,7 +438,7 @@ ERROR_Renamed:
 
     End Sub
 
-    '## RFC1.2.1 - this code can be used immediately by the Mass
+    '## This code can be used immediately by the Mass
     '##            Doc System - allows for users to output profiles as Excel files
 
     '## 13/11/2003 v1.1.44 Moved subroutine from FreamManageReports to FMain so

@@ -57,7 +57,7 @@ Public Class InvoiceJobsTests
         Return g_oDB.GetInvoiceTripCount(lInvID) & "/" & g_oDB.GetInvoiceFeeCount(lInvID)
     End Function
 
-    ''' <summary>J2: at start-up the main form offers to archive invoices older than the previous FBT year; Yes writes them under Archives\AcctNo\ in the 1.8 layout and takes them out of the database.</summary>
+    ''' <summary>At start-up the main form offers to archive invoices older than the previous FBT year; Yes writes them under Archives\AcctNo\ in the 1.8 layout and takes them out of the database.</summary>
     <Fact>
     Public Sub StartUpArchivesInvoicesOlderThanThePreviousFbtYear()
         DatabaseTests.FreshDatabase()
@@ -87,7 +87,7 @@ Public Class InvoiceJobsTests
         Assert.Equal("2/1", g_oDB.GetInvoiceTripCount(lInvID) & "/" & g_oDB.GetInvoiceFeeCount(lInvID))
     End Sub
 
-    ''' <summary>J3: Manage Invoices lists the imported invoices with their count; FMain's button opens it.</summary>
+    ''' <summary>Manage Invoices lists the imported invoices with their count; FMain's button opens it.</summary>
     <Fact>
     Public Sub ManageInvoicesListsTheImportedInvoices()
         DatabaseTests.FreshDatabase()
@@ -106,7 +106,7 @@ Public Class InvoiceJobsTests
         End Using
     End Sub
 
-    ''' <summary>J4: Import reads a GLIDe and a GATe file chosen together; a file imported again is removed and re-imported on Yes, and left as it was on No.</summary>
+    ''' <summary>Import reads a GLIDe and a GATe file chosen together; a file imported again is removed and re-imported on Yes, and left as it was on No.</summary>
     <Fact>
     Public Sub ImportReadsGlideAndGateFilesAndAsksBeforeReimporting()
         Dim aFiles() As String = SampleFiles("glide.txt", Glide, "gate.txt", GateText())
@@ -136,7 +136,7 @@ Public Class InvoiceJobsTests
         End Using
     End Sub
 
-    ''' <summary>J5: a file-format definition file changes the GATe layout, and a later GATe file of that version is read with the new positions.</summary>
+    ''' <summary>A file-format definition file changes the GATe layout, and a later GATe file of that version is read with the new positions.</summary>
     <Fact>
     Public Sub FormatFileSetsThePositionsOfLaterGateFiles()
         Dim aFiles() As String = SampleFiles("format.txt", String.Join(vbCrLf, "FFHEADER,9.0",
@@ -156,7 +156,7 @@ Public Class InvoiceJobsTests
         End Using
     End Sub
 
-    ''' <summary>J6: Archive copies the ticked invoice's source file, imported in this run, to Archives\AcctNo\ as InvNo_EndDate.txt and takes the invoice out of the database; a ticked invoice with no such file stays.</summary>
+    ''' <summary>Archive copies the ticked invoice's source file, imported in this run, to Archives\AcctNo\ as InvNo_EndDate.txt and takes the invoice out of the database; a ticked invoice with no such file stays.</summary>
     <Fact>
     Public Sub ArchiveCopiesTheSourceFileAndRemovesTheInvoice()
         Dim aFiles() As String = SampleFiles("TIM_INV5001.txt", GateText())
@@ -178,7 +178,7 @@ Public Class InvoiceJobsTests
         Assert.Equal("INV2", g_oDB.GetInvoices().Fields("InvRefNo").Value)
     End Sub
 
-    ''' <summary>J7: Delete removes the ticked invoice from the grid and the database after Yes.</summary>
+    ''' <summary>Delete removes the ticked invoice from the grid and the database after Yes.</summary>
     <Fact>
     Public Sub DeleteRemovesTheTickedInvoices()
         Dim aFiles() As String = SampleFiles("glide.txt", Glide, "gate.txt", GateText())
