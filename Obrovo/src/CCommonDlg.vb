@@ -208,7 +208,7 @@ Friend Class CCommonDlg
     ''' <summary>
     ''' Description and pattern pairs separated by "|", e.g. "Text files|*.txt|All files|*.*".
     ''' </summary>
-    Public Filter_Renamed As String
+    Public Filter As String
     Public FilterIndex As Integer
     ''' <summary>
     ''' Combination of CDG_OPENSAVECONSTANTS bits, passed to the dialog as is.
@@ -373,7 +373,7 @@ ErrorHandler:
         uShellFile.hwndOwner = hWnd
         uShellFile.hInstance = VB6.GetHInstance.ToInt32
 
-        sFilter = Filter_Renamed
+        sFilter = Filter
 
         'The filter lpstrFilter string passed to GetOpen/SaveFileName
         'must have "\0" instead of "|".  Since VB delimits filter entries
@@ -470,7 +470,7 @@ ErrorHandler:
     ''' Called from New. It starts hWnd at 0, so the dialog has no owner until a caller assigns
     ''' one.
     ''' </summary>
-    Private Sub Class_Initialize_Renamed()
+    Private Sub Class_Initialize()
         '****************************************************************
         ' PURP: Class Initialization routine.
         ' called automatically when an instance of this class is created.
@@ -507,7 +507,7 @@ ErrorHandler:
 
     Public Sub New()
         MyBase.New()
-        Class_Initialize_Renamed()
+        Class_Initialize()
     End Sub
 
 

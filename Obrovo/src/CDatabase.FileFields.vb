@@ -316,7 +316,7 @@ ErrHandler:
         Resume ExitFunction
     End Function
 
-    Private Sub Class_Initialize_Renamed()
+    Private Sub Class_Initialize()
         Dim lErrNum As Integer
         Dim strErrSource As String
         Dim strErrDesc As String
@@ -342,7 +342,7 @@ ErrHandler:
     End Sub
     Public Sub New()
         MyBase.New()
-        Class_Initialize_Renamed()
+        Class_Initialize()
     End Sub
 	
 	Public Function IsArchiveRequired(ByVal dtEarliestInvoiceDate As Date) As Boolean

@@ -15,8 +15,8 @@ Friend Class CMousePtr
 	'can be reset when this object is destroyed
 	Dim m_lMousePointer As System.Windows.Forms.Cursor
 #End Region
-#Region "Class_Initialize_Renamed - Constructor associated with the CMousePtr class"
-	Private Sub Class_Initialize_Renamed()
+#Region "Class_Initialize - Constructor associated with the CMousePtr class"
+	Private Sub Class_Initialize()
 		
 		' The pointer in effect is saved before the hourglass replaces it, so the later
 		' restore returns to that pointer and not always to the arrow.
@@ -26,11 +26,11 @@ Friend Class CMousePtr
 	End Sub
 	Public Sub New()
 		MyBase.New()
-		Class_Initialize_Renamed()
+		Class_Initialize()
 	End Sub
 #End Region
-#Region "Class_Terminate_Renamed - Destructor executed when the CMousePtr class goes out of scope"
-       Private Sub Class_Terminate_Renamed()
+#Region "Class_Terminate - Destructor executed when the CMousePtr class goes out of scope"
+       Private Sub Class_Terminate()
 
            System.Windows.Forms.Cursor.Current = m_lMousePointer
 
@@ -38,7 +38,7 @@ Friend Class CMousePtr
 	Protected Overrides Sub Finalize()
 		' The pointer is restored only through Finalize, which runs when the garbage collector
 		' finalizes this object on its finalizer thread, not when a variable leaves scope.
-		Class_Terminate_Renamed()
+		Class_Terminate()
 		MyBase.Finalize()
 	End Sub
 #End Region

@@ -14,8 +14,8 @@ Friend Class CNonMousePtr
 	'can be reset when this object is destroyed
 	Dim m_lMousePointer As System.Windows.Forms.Cursor
 #End Region
-#Region "Class_Initialize_Renamed - Constructor associated with the CNonMousePtr class"
-	Private Sub Class_Initialize_Renamed()
+#Region "Class_Initialize - Constructor associated with the CNonMousePtr class"
+	Private Sub Class_Initialize()
 		
 		' The current pointer is saved before the arrow is shown, so finalization can put it
 		' back.
@@ -25,11 +25,11 @@ Friend Class CNonMousePtr
 	End Sub
 	Public Sub New()
 		MyBase.New()
-		Class_Initialize_Renamed()
+		Class_Initialize()
 	End Sub
 #End Region
-#Region "Class_Terminate_Renamed - Destructor executed when the CNonMousePtr class goes out of scope"
-       Private Sub Class_Terminate_Renamed()
+#Region "Class_Terminate - Destructor executed when the CNonMousePtr class goes out of scope"
+       Private Sub Class_Terminate()
 
            System.Windows.Forms.Cursor.Current = m_lMousePointer
 
@@ -37,7 +37,7 @@ Friend Class CNonMousePtr
 	Protected Overrides Sub Finalize()
 		' The pointer is restored only from Finalize, so this happens when the garbage
 		' collector finalizes the object, not at the end of the caller's scope.
-		Class_Terminate_Renamed()
+		Class_Terminate()
 		MyBase.Finalize()
 	End Sub
 #End Region

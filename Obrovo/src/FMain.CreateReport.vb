@@ -40,12 +40,12 @@ Partial Friend Class FMain
         Dim n As Integer
         Dim l_strFirstColumn As String
 
-        Dim ctlCrystal As CCommonDlg
+        Dim ctlCommonDlg As CCommonDlg
 
         Dim strDesc As Object
         Dim l_strTotalRow As String
 
-        On Error GoTo ERROR_Renamed
+        On Error GoTo ERROR_HANDLER
 
         ' A new database object replaces the global one on each run.
         g_oDB = New CDatabase
@@ -340,13 +340,13 @@ Partial Friend Class FMain
 
                     l_strPath = GetOutputFilename("csv")
 
-                    ctlCrystal = New CCommonDlg
-                    With ctlCrystal
+                    ctlCommonDlg = New CCommonDlg
+                    With ctlCommonDlg
                         .hWnd = Me.Handle.ToInt32
                         .DialogTitle = "Save Report As..."
                         .InitDir = GetFilePath(l_strPath)
                         .FileName = GetFileName(l_strPath)
-                        .Filter_Renamed = "CSV Files (*.csv)|*.csv|All Files (*.*)|*.*"
+                        .Filter = "CSV Files (*.csv)|*.csv|All Files (*.*)|*.*"
                         .FilterIndex = 1
                         .Flags = &H200000 Or &H80000 Or &H8 Or &H4 Or &H2
                         .DefaultExt = "csv"
@@ -413,7 +413,7 @@ EXIT_FUNCTION:
         MousePtr = Nothing
         Exit Sub
 
-ERROR_Renamed:
+ERROR_HANDLER:
         Select Case Err.Number
             ' Raised when the Save dialog is cancelled.
             Case 32755
@@ -449,18 +449,18 @@ ERROR_Renamed:
         ' wait-form close.
         On Error Resume Next
         Dim l_strReportFile As String
-        Dim ctlCrystal As CCommonDlg
+        Dim ctlCommonDlg As CCommonDlg
         Dim objWait As FWait
 
         l_strReportFile = GetOutputFilename("xls")
 
-        ctlCrystal = New CCommonDlg
-        With ctlCrystal
+        ctlCommonDlg = New CCommonDlg
+        With ctlCommonDlg
             .hWnd = Me.Handle.ToInt32
             .DialogTitle = "Save Report As..."
             .InitDir = GetFilePath(l_strReportFile)
             .FileName = GetFileName(l_strReportFile)
-            .Filter_Renamed = "Excel Files (*.xls)|*.xls|All Files (*.*)|*.*"
+            .Filter = "Excel Files (*.xls)|*.xls|All Files (*.*)|*.*"
             .FilterIndex = 1
             .Flags = &H200000 Or &H80000 Or &H8 Or &H4 Or &H2
             .DefaultExt = "xls"

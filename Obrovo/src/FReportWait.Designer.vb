@@ -11,7 +11,7 @@ Partial Class FReportWait
 		If Disposing Then
             Static fTerminateCalled As Boolean
             If Not fTerminateCalled Then
-                Form_Terminate_Renamed() 'UPGRADE_NOTE: Form_Terminate() was upgraded to Form_Terminate_Renamed().
+                Form_Terminate()
                 fTerminateCalled = True
             End If
             If Not components Is Nothing Then

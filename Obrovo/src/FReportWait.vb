@@ -159,7 +159,7 @@ PROC_ERR:
             moMousePtr = Nothing
         Else
             ' moMousePtr holds an instance only while cancel is disabled. Re-enabling cancel or
-            ' Form_Terminate_Renamed drops it.
+            ' Form_Terminate drops it.
             moMousePtr = New CMousePtr
         End If
 
@@ -192,7 +192,7 @@ PROC_ERR:
     End Sub
 
     '---------------------------------------------------------------------------------
-    Private Sub Form_Terminate_Renamed()
+    Private Sub Form_Terminate()
         '---------------------------------------------------------------------------------
         Const PROC_NAME As String = "Form_Terminate"
         Dim nRaisingErrNo As Integer

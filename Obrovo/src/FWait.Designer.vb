@@ -13,7 +13,7 @@ Option Explicit On
 		If Disposing Then
 			Static fTerminateCalled As Boolean
 			If Not fTerminateCalled Then
-				Form_Terminate_Renamed()
+				Form_Terminate()
 				fTerminateCalled = True
 			End If
 			If Not components Is Nothing Then

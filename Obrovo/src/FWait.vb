@@ -96,7 +96,7 @@ ErrHandler:
 		Dim strErrSource As String
 		Dim strErrDescription As String
 		
-		' This object is held for the form's lifetime and released in Form_Terminate_Renamed.
+		' This object is held for the form's lifetime and released in Form_Terminate.
 		moMousePtr = New CMousePtr
 		
 ExitProc:
@@ -113,7 +113,7 @@ ErrHandler:
 	End Sub
 	
 	'UPGRADE_WARNING: Event Form.Terminate has a new behavior. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
-    Private Sub Form_Terminate_Renamed()
+    Private Sub Form_Terminate()
         On Error GoTo ErrHandler
 
         Dim lErrNum As Integer

@@ -292,15 +292,15 @@ PROC_ERR:
                                 ' renamed onto that name. The new copy goes to a "temp" name
                                 ' before any rename, so a failed copy leaves the existing archive
                                 ' file in place.
-                                Dim _strSourceportBakfilename As String = My.Application.Info.DirectoryPath & "/Archives/" & strAccno & "/" & strFileTitle.Substring(0, strFileTitle.Length - 4) & ".bak"
+                                Dim strBakFilename As String = My.Application.Info.DirectoryPath & "/Archives/" & strAccno & "/" & strFileTitle.Substring(0, strFileTitle.Length - 4) & ".bak"
 
-                                If File.Exists(_strSourceportBakfilename) Then
-                                    My.Computer.FileSystem.DeleteFile(_strSourceportBakfilename)
+                                If File.Exists(strBakFilename) Then
+                                    My.Computer.FileSystem.DeleteFile(strBakFilename)
                                 End If
                                 My.Computer.FileSystem.CopyFile(strFileName, My.Application.Info.DirectoryPath & "/Archives/" & strAccno & "/" & strFileTitle & "temp", True)
                                 fileexists = True
                                 strInvIDs = strInvIDs & dgvrow.Cells.Item("ID").Value.ToString & "|"
-                                Rename(My.Application.Info.DirectoryPath & "/Archives/" & strAccno & "/" & strFileTitle, _strSourceportBakfilename) 'File change final datestamp
+                                Rename(My.Application.Info.DirectoryPath & "/Archives/" & strAccno & "/" & strFileTitle, strBakFilename) 'File change final datestamp
                                 File.SetLastWriteTime(My.Application.Info.DirectoryPath & "/Archives/" & strAccno & "/" & strFileTitle.Substring(0, strFileTitle.Length - 4) & ".bak", DateTime.Now)
                                 Rename(My.Application.Info.DirectoryPath & "/Archives/" & strAccno & "/" & strFileTitle & "temp", My.Application.Info.DirectoryPath & "/Archives/" & strAccno & "/" & strFileTitle) 'Temp file final datestamp
                                 File.SetLastWriteTime(My.Application.Info.DirectoryPath & "/Archives/" & strAccno & "/" & strFileTitle, DateTime.Now)

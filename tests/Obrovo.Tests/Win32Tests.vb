@@ -72,7 +72,7 @@ Public Class Win32Tests
     Public Sub ShowSaveGivesTheChosenFileOrNothing()
         Dim oDialog As New CCommonDlg With {
             .DialogTitle = "Save Report As...", .InitDir = Path.GetTempPath(), .FileName = "obrovo-test.csv",
-            .Filter_Renamed = "CSV Files (*.csv)|*.csv|All Files (*.*)|*.*", .FilterIndex = 1,
+            .Filter = "CSV Files (*.csv)|*.csv|All Files (*.*)|*.*", .FilterIndex = 1,
             .Flags = &H200000 Or &H80000 Or &H8 Or &H4 Or &H2, .DefaultExt = "csv", .CancelError = True}
         DialogAnswers.Answer(DialogResult.Cancel)
         oDialog.ShowSave()
