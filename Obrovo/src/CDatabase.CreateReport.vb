@@ -92,7 +92,7 @@ Partial Friend Class CDatabase
                             "  WHERE C.eTagID = E.eTagID " & _
                             "  AND I.InvID = C.InvID " & _
                             "  AND (WeekDay(C.StartDate) NOT IN (" & strBHDayList & ") OR (Format(C.StartDate, ""hh:nn"")<" & InQuotes(strBHTimeFrom) & " OR Format(C.StartDate, ""hh:nn"")>" & InQuotes(strBHTimeTo) & "))   " & strWhereClause & " " & _
-                            "  ]. AS TEMP ORDER BY IsBH DESC, " & strSortBy & ", Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2), StartTime"
+                            "  ]. AS TEMP ORDER BY IsBH DESC, " & strSortBy & ", " & mstrStartDateOrder & ", StartTime"
 
             Case MGlobal.enuReportType.enuBusHoursAdv
                 '//ADV BUSINESS HOURS
@@ -390,7 +390,7 @@ Partial Friend Class CDatabase
                     End If
                 End If
                 strQuery = strQuery & ")    " & strWhereClause & " " & _
-                            "    ]. AS TEMP ORDER BY IsBH DESC, " & strSortBy & ", Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2), StartTime"
+                            "    ]. AS TEMP ORDER BY IsBH DESC, " & strSortBy & ", " & mstrStartDateOrder & ", StartTime"
 
             Case MGlobal.enuReportType.enuWeekday
                 If Len(strDateWhere) > 0 Then strWhereClause = "AND " & strDateWhere & strWhereClause
@@ -520,7 +520,7 @@ Partial Friend Class CDatabase
                             "  WHERE C.eTagID = E.eTagID " & _
                             "  AND I.InvID = C.InvID " & _
                             "  " & strWhereClause & "" & _
-                            "]. AS TEMP ORDER BY " & strSortBy & ", Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2), StartTime"
+                            "]. AS TEMP ORDER BY " & strSortBy & ", " & mstrStartDateOrder & ", StartTime"
 
             Case Else
                 '//This shoudn't happen but just in case

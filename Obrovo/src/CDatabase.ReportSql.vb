@@ -94,7 +94,7 @@ Partial Friend Class CDatabase
                 "   AND I.InvID = C.InvID   " & _
                 "   AND (WeekDay(C.StartDate) NOT IN (" & strBHDayList & ") OR (Format(C.StartDate, ""hh:nn"")<" & InQuotes(strBHTimeFrom) & " OR Format(C.StartDate, ""hh:nn"")>" & InQuotes(strBHTimeTo) & "))  " & _
                 " " & strWhere & " " & _
-                "   ]. AS TEMP ORDER BY IsBH DESC, " & strSortBy & ", Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2), StartTime"
+                "   ]. AS TEMP ORDER BY IsBH DESC, " & strSortBy & ", " & mstrStartDateOrder & ", StartTime"
             Case enuReportType.enuBusHoursDetailed_BH
                 If Len(sDateWhere) > 0 Then
                     strWhere = "AND " & sDateWhere & strWhere
@@ -110,7 +110,7 @@ Partial Friend Class CDatabase
                 "   AND I.InvID = C.InvID   " & _
                 "   AND WeekDay(C.StartDate) IN (" & strBHDayList & ") AND (Format(C.StartDate, ""hh:nn"")>=" & InQuotes(strBHTimeFrom) & " AND Format(C.StartDate, ""hh:nn"")<=" & InQuotes(strBHTimeTo) & ")  " & _
                 " " & strWhere & " " & _
-                "   ]. AS TEMP ORDER BY " & strSortBy & ", Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2), StartTime"
+                "   ]. AS TEMP ORDER BY " & strSortBy & ", " & mstrStartDateOrder & ", StartTime"
             Case enuReportType.enuBusHoursDetailed_NBH
                 If Len(sDateWhere) > 0 Then
                     strWhere = "AND " & sDateWhere & strWhere
@@ -126,7 +126,7 @@ Partial Friend Class CDatabase
                 "   AND I.InvID = C.InvID   " & _
                 "   AND (WeekDay(C.StartDate) NOT IN (" & strBHDayList & ") OR (Format(C.StartDate, ""hh:nn"")<" & InQuotes(strBHTimeFrom) & " OR Format(C.StartDate, ""hh:nn"")>" & InQuotes(strBHTimeTo) & "))  " & _
                 " " & strWhere & " " & _
-                "   ]. AS TEMP ORDER BY " & strSortBy & ", Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2), StartTime"
+                "   ]. AS TEMP ORDER BY " & strSortBy & ", " & mstrStartDateOrder & ", StartTime"
             Case enuReportType.enuBusHoursAdv
                 Dim BusDayTimeRanges() As String
                 Dim BusDayTimeRanges1 As String
@@ -391,7 +391,7 @@ Partial Friend Class CDatabase
                 End If
                 strSQL = strSQL & ")" & _
                 "  " & strWhere & " " & _
-                "  ]. AS TEMP ORDER BY IsBH DESC, " & strSortBy & ", Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2), StartTime"
+                "  ]. AS TEMP ORDER BY IsBH DESC, " & strSortBy & ", " & mstrStartDateOrder & ", StartTime"
 
             Case enuReportType.enuBusHoursAdvDetailed_BH
                 Dim BusDayTimeRanges() As String
@@ -500,7 +500,7 @@ Partial Friend Class CDatabase
                 End If
                 strSQL = strSQL & ") " & _
                 "  " & strWhere & " " & _
-                "  ]. AS TEMP ORDER BY " & strSortBy & ", Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2), StartTime"
+                "  ]. AS TEMP ORDER BY " & strSortBy & ", " & mstrStartDateOrder & ", StartTime"
 
             Case enuReportType.enuBusHoursAdvDetailed_NBH
                 Dim BusDayTimeRanges() As String
@@ -613,7 +613,7 @@ Partial Friend Class CDatabase
                 End If
                 strSQL = strSQL & ") " & _
                 "  " & strWhere & " " & _
-                "  ]. AS TEMP ORDER BY " & strSortBy & ", Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2), StartTime"
+                "  ]. AS TEMP ORDER BY " & strSortBy & ", " & mstrStartDateOrder & ", StartTime"
 
 
             Case enuReportType.enuWeekday
@@ -741,7 +741,7 @@ Partial Friend Class CDatabase
                 strSQL = strSQL & "FROM [" & _
                 "   SELECT I.InvRefNo, C.InvID, E.AcctNo, E.eTagSerial, E.LPN, E.State, E.FleetID, C.Is_A_Trip as TripCount, TollWay As TollRoad, GantryStart, GantryEnd, Format(C.StartDate, ""dd/mm/yyyy"") AS StartDate, Format(C.StartDate, ""hh:nn"") AS StartTime, Format(C.EndDate, ""dd/mm/yyyy"") AS EndDate, Format(C.EndDate, ""hh:nn"") AS EndTime, C.TripCost AS Toll, C.FeeCost as Fee, (CCur(C.FeeGST)+CCur(C.TripGST)) as GST   " & _
                 "   FROM Costs C, eTagDetails E, Invoices I    WHERE C.eTagID = E.eTagID    AND I.InvID = C.InvID    " & strWhere & "]. AS TEMP " & _
-                "ORDER BY " & strSortBy & ", Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2), StartTime"
+                "ORDER BY " & strSortBy & ", " & mstrStartDateOrder & ", StartTime"
 
             Case Else
                 GoTo ExitProc

@@ -41,6 +41,8 @@ Partial Friend Class CDatabase
 	Const mstrTblETag As String = "eTagDetails"
 	Const mstrTblCosts As String = "Costs"
 	Const mstrTblInv As String = "Invoices"
+	' Orders the report rows by their dd/mm/yyyy StartDate text as dates: year, month, then day.
+	Const mstrStartDateOrder As String = "Mid(StartDate, 7, 4), Mid(StartDate, 4, 2), Mid(StartDate, 1, 2)"
 
 	'---------------------------------------------------------------------------------------
 	' Procedure : Initialise
