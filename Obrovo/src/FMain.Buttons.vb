@@ -251,6 +251,18 @@ ErrLabel:
 
 
     ''' <summary>
+    ''' Cuts a |-separated list to 255 characters. Cutting at 256 and then back to just before the
+    ''' last | keeps only whole entries: if a | falls at position 256, the result is exactly 255
+    ''' characters, and an entry that straddles the limit is dropped whole. With no | in the first
+    ''' 256 characters, the list is cut to 255 characters.
+    ''' </summary>
+    Private Function CutToWholeEntries(ByVal strList As String) As String
+        strList = VB.Left(strList, 256)
+        If InStrRev(strList, "|") > 0 Then Return VB.Left(strList, InStrRev(strList, "|") - 1)
+        Return VB.Left(strList, 255)
+    End Function
+
+    ''' <summary>
     ''' Builds a profile from the form and either overwrites the profile named in lblProfileDesc or
     ''' adds a new one.
     ''' </summary>
@@ -319,16 +331,7 @@ ErrLabel:
                            "Continue to save the profile?", Me.Text, True) Then
                     GoTo ExitProc
                 End If
-                ' Cutting at 256 and then back to just before the last | keeps only whole entries.
-                ' If a | falls at position 256, the result is exactly 255 characters. An entry
-                ' that straddles the limit is dropped whole. With no | in the first 256
-                ' characters, the list is cut to 255 characters.
-                .strAcctIDs = VB.Left((.strAcctIDs), 256)
-                If InStrRev((.strAcctIDs), "|") > 0 Then
-                    .strAcctIDs = VB.Left((.strAcctIDs), InStrRev((.strAcctIDs), "|") - 1)
-                Else
-                    .strAcctIDs = VB.Left((.strAcctIDs), 255)
-                End If
+                .strAcctIDs = CutToWholeEntries(.strAcctIDs)
             End If
             ' Fleet IDs, plates and e-Tags use the same split and the same whole-entry cut as the
             ' account IDs.
@@ -338,12 +341,7 @@ ErrLabel:
                            "Continue to save the profile?", Me.Text, True) Then
                     GoTo ExitProc
                 End If
-                .strFleetIDs = VB.Left((.strFleetIDs), 256)
-                If InStrRev((.strFleetIDs), "|") > 0 Then
-                    .strFleetIDs = VB.Left((.strFleetIDs), InStrRev((.strFleetIDs), "|") - 1)
-                Else
-                    .strFleetIDs = VB.Left((.strFleetIDs), 255)
-                End If
+                .strFleetIDs = CutToWholeEntries(.strFleetIDs)
             End If
             .strLPNs = Replace(txtLPNs.Text, Chr(13) & Chr(10), "|")
             If Len((.strLPNs)) > 255 Then
@@ -351,12 +349,7 @@ ErrLabel:
                            "Continue to save the profile?", Me.Text, True) Then
                     GoTo ExitProc
                 End If
-                .strLPNs = VB.Left((.strLPNs), 256)
-                If InStrRev((.strLPNs), "|") > 0 Then
-                    .strLPNs = VB.Left((.strLPNs), InStrRev((.strLPNs), "|") - 1)
-                Else
-                    .strLPNs = VB.Left((.strLPNs), 255)
-                End If
+                .strLPNs = CutToWholeEntries(.strLPNs)
             End If
             .strETags = Replace(txtTags.Text, Chr(13) & Chr(10), "|")
             If Len((.strETags)) > 255 Then
@@ -364,12 +357,7 @@ ErrLabel:
                            "Continue to save the profile?", Me.Text, True) Then
                     GoTo ExitProc
                 End If
-                .strETags = VB.Left((.strETags), 256)
-                If InStrRev((.strETags), "|") > 0 Then
-                    .strETags = VB.Left((.strETags), InStrRev((.strETags), "|") - 1)
-                Else
-                    .strETags = VB.Left((.strETags), 255)
-                End If
+                .strETags = CutToWholeEntries(.strETags)
             End If
             ' Dates and invoice numbers are stored as typed, with no checks here.
             .strDateFrom = txtDateFrom.Text
