@@ -9,6 +9,7 @@ Option Explicit On
 ''' application the pointer is arrow.
 ''' </summary>
 Friend Class CNonMousePtr
+	Implements System.IDisposable
 #Region "CNonMousePtr class Variable Declarations"
 	'Local variable to hold the current mouse pointer so it
 	'can be reset when this object is destroyed
@@ -35,10 +36,17 @@ Friend Class CNonMousePtr
 
        End Sub
 	Protected Overrides Sub Finalize()
-		' The pointer is restored only from Finalize, so this happens when the garbage
-		' collector finalizes the object, not at the end of the caller's scope.
+		' Without a Dispose call the pointer is restored here, when the garbage collector
+		' finalizes the object.
 		Class_Terminate()
 		MyBase.Finalize()
+	End Sub
+	''' <summary>
+	''' Restores the pointer at once, as at the end of a Using block, and not again on finalizing.
+	''' </summary>
+	Public Sub Dispose() Implements System.IDisposable.Dispose
+		Class_Terminate()
+		System.GC.SuppressFinalize(Me)
 	End Sub
 #End Region
 End Class

@@ -646,10 +646,10 @@ ErrLabel:
 				chkDay.Item(iDayEnum + 1).CheckState = System.Windows.Forms.CheckState.Unchecked
 			Else
 				chkDay.Item(iDayEnum + 1).CheckState = System.Windows.Forms.CheckState.Checked
-				' A checked entry such as "1,06:00,8.0" is 11 characters long. A shorter one, such
-				' as a bare "1", keeps the values from the reset above. The time and the hours are
-				' copied only when Split gives at least three fields.
-				If Len(strArgsDay(iDayEnum)) > 9 Then
+				' A bare "1" keeps the values from the reset above. The time and the hours of an
+				' entry such as "1,06:00,8.0" or "1,06:00,8" are copied only when Split gives at
+				' least three fields.
+				If Len(strArgsDay(iDayEnum)) > 1 Then
 					strArgs = Split(strArgsDay(iDayEnum), ",")
 					If UBound(strArgs) > 1 Then txtTimeFrom(iDayEnum + 1).Text = strArgs(1)
 					If UBound(strArgs) > 1 Then txtHours(iDayEnum + 1).Text = strArgs(2)
@@ -687,7 +687,7 @@ ErrLabel:
 		Dim iDayIndex As Integer
 		
 		For iDayIndex = 1 To 7
-			chkDay.Item(iDayIndex).Text = WeekdayName(iDayIndex)
+			chkDay.Item(iDayIndex).Text = WeekdayName(iDayIndex, False, VB.FirstDayOfWeek.Sunday)
 			txtTimeFrom.Item(iDayIndex).Text = DFLT_TIME_FROM
 			txtHours.Item(iDayIndex).Text = DFLT_DURATION
 			If iDayIndex = vbSunday Or iDayIndex = vbSaturday Then
@@ -793,7 +793,7 @@ ErrLabel:
 			strEndTime = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, 60 * CDbl(txtHours.Item(lDayIndex).Text), CDate(strFirstDayOfWeekFirstMonth & " " & txtTimeFrom.Item(lDayIndex).Text))
 			
 			' Update the label
-			lblEndTime.Item(lDayIndex).Text = VB6.Format(strEndTime, "hh:nn") & " (" & WeekdayName(Weekday(strEndTime), True) & ")"
+			lblEndTime.Item(lDayIndex).Text = VB6.Format(strEndTime, "hh:nn") & " (" & WeekdayName(Weekday(strEndTime), True, VB.FirstDayOfWeek.Sunday) & ")"
 		End If
 ExitLabel: 
 		On Error Resume Next

@@ -193,7 +193,7 @@ PROC_ERR:
             _lblEndTime_2.Text = strEndtime
         End If
     End Sub
-    Private Sub Validate_txtHours_2(ByVal sender As Object, ByVal e As System.EventArgs) Handles _txtHours_2.Leave, _txtHours_2.KeyUp
+    Private Sub Validate_txtHours_2(ByVal sender As Object, ByVal e As System.EventArgs) Handles _txtHours_2.Leave
         Dim strEndtime As String
         Dim strCheckbox As String = CheckBox2.Text
         If ValidateDuration(sender, e) Then
@@ -283,20 +283,21 @@ PROC_ERR:
     End Sub
 
     Private Function CalculateEndTime(ByVal strStartTime As String, ByVal strDuration As String, ByVal strDay As String) As String
-        ' Expects the start as "h:mm" and the duration with a decimal point. Without a second part
-        ' the index (1) throws IndexOutOfRangeException, and a non-numeric part makes
-        ' Convert.ToInt32 throw.
+        ' Expects the start as "h:mm" and the duration with a decimal point. While the other box
+        ' is empty or not yet checked there is no end time, and the label is cleared.
         Dim strTimeParts() As String = strStartTime.Split(New Char() {":"c})
         Dim strDurationParts() As String = strDuration.Split(New Char() {"."c})
-        ' Hours wrap with Mod 24, and each tenth of an hour becomes six minutes. For example,
-        ' start "22:00" with duration "4.5" gives (22 + 4) Mod 24 = 2 and 0 + 5 * 6 = 30, so
-        ' "2:30". Under Option Strict Off the minutes string plus a number adds numerically rather
-        ' than concatenating.
-        Dim strEndTime As String = Convert.ToString((Convert.ToInt32(strTimeParts(0)) + Convert.ToInt32(strDurationParts(0))) Mod 24) & ":" & Convert.ToString(Convert.ToInt32(strTimeParts(1) + Convert.ToInt32(strDurationParts(1)) * 6))
+        If UBound(strTimeParts) < 1 Or UBound(strDurationParts) < 1 Then Return ""
+        If Not (IsNumeric(strTimeParts(0)) And IsNumeric(strTimeParts(1)) And IsNumeric(strDurationParts(0)) And IsNumeric(strDurationParts(1))) Then Return ""
+        ' The end is counted in minutes, each tenth of an hour being six, and the hours wrap with
+        ' Mod 24. For example, start "22:30" with duration "4.5" gives 1350 + 270 = 1620 minutes,
+        ' so "3:00".
+        Dim iMinutes As Integer = Convert.ToInt32(strTimeParts(0)) * 60 + Convert.ToInt32(strTimeParts(1)) + Convert.ToInt32(strDurationParts(0)) * 60 + Convert.ToInt32(strDurationParts(1)) * 6
+        Dim strEndTime As String = Convert.ToString((iMinutes \ 60) Mod 24) & ":" & Format(iMinutes Mod 60, "00")
 
-        ' A whole-hour sum of 24 or more means the span ends on the following day. For example, 22
-        ' + 4 = 26 takes the next day's label, while 6 + 12 = 18 keeps the same day.
-        If (Convert.ToInt32(strTimeParts(0)) + Convert.ToInt32(strDurationParts(0))) / 24 >= 1 Then
+        ' A sum of 24 hours or more means the span ends on the following day. For example, 22:30
+        ' + 4.5 takes the next day's label, while 6:00 + 12.0 keeps the same day.
+        If iMinutes >= 24 * 60 Then
             Dim strNextDay As String = fnGetNextDay(strDay)
             strEndTime = strEndTime & " " & strNextDay
         Else
@@ -363,7 +364,7 @@ PROC_ERR:
             Else
                 iHours = Convert.ToInt32(strHours)
                 iMinutes = Convert.ToInt32(strMinutes)
-                If iHours > 24 Or iMinutes > 60 Or (iHours > 23 And iMinutes > 60) Then
+                If iHours > 23 Or iHours < 0 Or iMinutes > 59 Or iMinutes < 0 Then
                     sender.BackColor = Color.Yellow
                     sender.Focus()
                 Else

@@ -172,11 +172,11 @@ Partial Friend Class FMain
 		optBusHours(0).Checked = True
 		
 		For iCounter = 1 To 7
-			VB6.SetItemString(cboDayFrom, iCounter - 1, WeekdayName(iCounter))
-			VB6.SetItemString(cboDayTo, iCounter - 1, WeekdayName(iCounter))
+			VB6.SetItemString(cboDayFrom, iCounter - 1, WeekdayName(iCounter, False, VB.FirstDayOfWeek.Sunday))
+			VB6.SetItemString(cboDayTo, iCounter - 1, WeekdayName(iCounter, False, VB.FirstDayOfWeek.Sunday))
 		Next iCounter
-		' Items come from WeekdayName with the system first day of week. Indexes 1 and 5 are
-		' Monday and Friday only where the system week starts on Sunday.
+		' Items run from Sunday whatever the system's first day of the week, so indexes 1 and 5 are
+		' Monday and Friday.
 		cboDayFrom.SelectedIndex = 1 'MONDAY
 		cboDayTo.SelectedIndex = 5 'FRIDAY
 		

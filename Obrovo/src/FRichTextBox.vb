@@ -108,11 +108,11 @@ ErrHandler:
         ' Any other alignment, including the MiddleCenter default, leaves Left where the designer
         ' placed it.
         Select Case m_lFormPos
-            Case 0
+            Case 0, System.Drawing.ContentAlignment.TopLeft
 
                 Me.Left = 0
 
-            Case System.Drawing.ContentAlignment.TopLeft
+            Case System.Drawing.ContentAlignment.TopRight
 
                 Me.Left = VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(Screen.PrimaryScreen.Bounds.Width) - m_lFormWidth)
             Case System.Drawing.ContentAlignment.TopCenter

@@ -106,18 +106,24 @@ Public Class CriteriaJobsTests
     ''' <summary>
     ''' Set Advanced opens on Monday to Friday 06:00 for 12 hours. OK hands the ticked days and the
     ''' non-business dates (sorted as dates) to the main window, which opens the dialog with them
-    ''' next time; Cancel keeps them.
+    ''' next time; Cancel keeps them. The days run Sunday to Saturday where the week starts on
+    ''' Monday too, and a stored day with whole hours opens as stored.
     ''' </summary>
     <Fact>
     Public Sub AdvancedHoursReachTheMainWindowOnOKOnly()
-        Dim aFirst() As String = {}, aSecond() As String = {}, aThird() As String = {}
-        Dim strDates As String = ""
+        Dim aFirst() As String = {}, aSecond() As String = {}, aThird() As String = {}, aStored() As String
+        Dim strDates As String = "", strDayNames As String = ""
+        Dim oCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = CType(oCulture.Clone(), Globalization.CultureInfo)
+        Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.FirstDayOfWeek = DayOfWeek.Monday
         Using oForm As FMain = StartMain()
+            strDayNames = oForm.cboDayFrom.Text
             oForm._optRptType_2.Checked = True
             oForm._optBusHours_1.Checked = True
             DialogAnswers.Answer(Sub(f)
                                      Dim oHours As FBusinessHours = f
                                      aFirst = Days(oHours)
+                                     strDayNames &= "," & oHours._chkDay_1.Text
                                      oHours._chkDay_1.CheckState = CheckState.Checked
                                      oHours.ActiveControl = oHours._txtTimeFrom_1
                                      oHours._txtTimeFrom_1.Text = "22:00"
@@ -145,6 +151,14 @@ Public Class CriteriaJobsTests
                                  End Sub)
             oForm.cmdSetAdvBusHours.PerformClick()
         End Using
+        Using oHours As New FBusinessHours
+            oHours.Initialise("0|1,07:00,8|0|0|0|0|0|")
+            oHours.Show()
+            aStored = Days(oHours)
+        End Using
+        Threading.Thread.CurrentThread.CurrentCulture = oCulture
+        Assert.Equal("Monday,Sunday", strDayNames)
+        Assert.Equal("True,07:00,8,15:00 (Mon", aStored(1))
         Assert.Equal(DefaultDays, aFirst)
         Assert.Equal({"True,22:00,8.0,06:00 (Mon"}.Concat(DefaultDays.Skip(1)), aSecond)
         Assert.Equal("25/12/2024" & vbCrLf & "02/01/2025", strDates)
